@@ -233,6 +233,8 @@ Public Class Form_Spettro
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Button_HVSR.Enabled = True
         Form_base.GroupBox_ACQ.Enabled = True
+        ' Under Mono hiding does not end ShowDialog; a DialogResult does, as on Windows.
+        DialogResult = DialogResult.Cancel
         Me.Hide()
         Form_HVSR_resoconto.Hide()
         ripeti_HVSR = False
@@ -676,6 +678,8 @@ Public Class Form_Spettro
         setta_grafici_HVSR()
 
         'High resolution
+        ' Grafico_HVSR adds the windows into HVm, so it starts from zero as in evaluate_HVSR.
+        ReDim HVm(larghezza_settori_spettro)
         Grafico_HVSR(HVm, HV)
         Label_num_finestre.Text = N_sub_pezzi_pulito
 
@@ -777,6 +781,7 @@ Public Class Form_Spettro
             Form_HVSR_resoconto.Label_sesame.ForeColor = Color.Red
             Form_HVSR_resoconto.Label_sesame.Text = "SESAME Conditions Not Satisfied"
         End If
+        Form_HVSR_resoconto.Show()
         Form_SESAME_Cond.Show()
         Form_SESAME_Cond.Location = New Point(Me.Left, 20)
     End Sub

@@ -1024,11 +1024,11 @@ dopo_chiusura:
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_RS_settori.Click
         Dim i As Integer
-        ' Clears every series, including the trace in Series(0).
-        Chart_time_z.Series.Clear()
-        Chart_time_x.Series.Clear()
-        Chart_time_y.Series.Clear()
-        For i = 0 To N_settore
+        ' Clears the marked windows, Series(1) to Series(N_settore); the trace in Series(0) stays.
+        For i = 1 To N_settore
+            Chart_time_z.Series(i).Points.Clear()
+            Chart_time_x.Series(i).Points.Clear()
+            Chart_time_y.Series(i).Points.Clear()
         Next
         N_settore = 0
 

@@ -194,7 +194,7 @@ Module Varie
         Exit Sub
 ' Reached on a missing file or on any read or conversion error. Values parsed from earlier lines
 ' before the failure keep their new values.
-ad: N_samples = 256 : Fs = 500 : NO_DC = False
+ad: Fs = 500 : NO_DC = False
 
     End Sub
 
@@ -1074,7 +1074,7 @@ ad: N_samples = 256 : Fs = 500 : NO_DC = False
 
     ''' <summary>
     ''' Series 0 of each time chart carries the trace as a black line filled by grafico_x/y/z;
-    ''' series 1 to max_N_settori are light area series. Setting gain = 0 selects automatic scaling
+    ''' series 1 to max_N_settori+1 are light area series, one for each of the 17 windows. Setting gain = 0 selects automatic scaling
     ''' in auto_gain_x/y/z.
     ''' </summary>
     Sub setta_grafico_tempo()
@@ -1084,13 +1084,13 @@ ad: N_samples = 256 : Fs = 500 : NO_DC = False
 
 
         Form_base.Chart_time_z.Series.Clear() : Form_base.Chart_time_x.Series.Clear() : Form_base.Chart_time_y.Series.Clear()
-        For k = 0 To max_N_settori
+        For k = 0 To max_N_settori + 1
             Form_base.Chart_time_z.Series.Add(New System.Windows.Forms.DataVisualization.Charting.Series(k))
             Form_base.Chart_time_x.Series.Add(New System.Windows.Forms.DataVisualization.Charting.Series(k))
             Form_base.Chart_time_y.Series.Add(New System.Windows.Forms.DataVisualization.Charting.Series(k))
         Next
 
-        For k = 1 To max_N_settori
+        For k = 1 To max_N_settori + 1
             Form_base.Chart_time_z.Series(k).ChartType = Windows.Forms.DataVisualization.Charting.SeriesChartType.Area
             Form_base.Chart_time_z.Series(k).Color = System.Drawing.Color.LightCoral
 

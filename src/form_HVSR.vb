@@ -9,10 +9,12 @@ Public Class form_HVSR
         LP_filtro_10Hz = RadioButton_LP_10.Checked
         LP_filtro_50Hz = RadioButton_LP_50.Checked
         Hide()
+        ' With no file loaded evaluate_HVSR says "No File !".
+        If N_samples = 0 Then evaluate_HVSR() : Exit Sub
         filtra_segnale_tempo()
-        ' Form_Spettro was shown with ShowDialog: hiding it, as its EXIT does, gives the main window
+        ' Form_Spettro was shown with ShowDialog: ending it, as its EXIT does, gives the main window
         ' back for the selection.
-        Form_Spettro.Hide()
+        Form_Spettro.DialogResult = DialogResult.Cancel
         Form_base.GroupBox_settori.Visible = True
         Form_base.Timer_blink.Enabled = True
     End Sub

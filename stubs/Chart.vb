@@ -335,7 +335,7 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
         Private Sub Controlla(ByVal sender As Object, ByVal e As EventArgs)
             If ChartAreas.Count = 0 Then Exit Sub
             Dim a As ChartArea = ChartAreas(0)
-            Dim f As String = String.Join(" ", a.AxisX.Minimum, a.AxisX.Maximum, a.AxisX.IsLogarithmic, a.AxisX.Interval, a.AxisY.Minimum, a.AxisY.Maximum)
+            Dim f As String = String.Join(" ", a.AxisX.Minimum, a.AxisX.Maximum, a.AxisX.IsLogarithmic, a.AxisX.Interval, a.AxisY.Minimum, a.AxisY.Maximum, a.CursorX.SelectionStart, a.CursorX.SelectionEnd)
             If f <> firma Then firma = f : Invalidate()
         End Sub
 
