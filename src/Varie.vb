@@ -1074,8 +1074,8 @@ ad: Fs = 500 : NO_DC = False
 
     ''' <summary>
     ''' Series 0 of each time chart carries the trace as a black line filled by grafico_x/y/z;
-    ''' series 1 to max_N_settori+1 are light area series, one for each of the 17 windows. Setting gain = 0 selects automatic scaling
-    ''' in auto_gain_x/y/z.
+    ''' series 1 to max_N_settori+1 are light area series, one for each of the 17 windows. Setting
+    ''' gain = 0 selects automatic scaling in auto_gain_x/y/z.
     ''' </summary>
     Sub setta_grafico_tempo()
 
