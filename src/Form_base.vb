@@ -899,7 +899,7 @@ dopo_chiusura:
 
             ' Max_x/y/z hold sums and then means, not maxima. The mean is subtracted so each trace
             ' is centred on zero before plotting and integration.
-            For ind_file = 1 To N_samples
+            For ind_file = 0 To N_samples - 1
                 Max_x = Max_x + Table(0, ind_file)
                 Max_y = Max_y + Table(1, ind_file)
                 Max_z = Max_z + Table(2, ind_file)
@@ -907,7 +907,7 @@ dopo_chiusura:
             Max_x = Max_x / N_samples
             Max_y = Max_y / N_samples
             Max_z = Max_z / N_samples
-            For ind_file = 1 To N_samples
+            For ind_file = 0 To N_samples - 1
                 Table(0, ind_file) = Table(0, ind_file) - Max_x
                 Table(1, ind_file) = Table(1, ind_file) - Max_y
                 Table(2, ind_file) = Table(2, ind_file) - Max_z
