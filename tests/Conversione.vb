@@ -1,0 +1,41 @@
+Imports System.IO
+
+''' <summary>TOOLS: the SAF conversion form.</summary>
+Public Class Conversione
+
+    <Fact>
+    Public Sub Open_and_save_keep_the_header_and_write_whole_samples()
+        Dim originale As String = ScriviSaf(50, Function(i) {i + 0.75, -i - 0.25, 2.5 * i})
+        Dim copia As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".saf")
+        Esegui(Sub()
+                   Dim f = Forme.Form_SAF_conv
+                   f.Show()
+                   Rispondi(originale)
+                   Clicca(f.Button_apri)
+                   Rispondi(copia)
+                   Clicca(f.Button_salva)
+                   f.Close()
+                   Dim righe As String() = File.ReadAllLines(copia)
+                   Assert.Equal(File.ReadAllLines(originale).Take(9), righe.Take(9))
+                   For i As Integer = 0 To 49
+                       Assert.Equal({Math.Floor(i + 0.75), Math.Floor(-i - 0.25), Math.Floor(2.5 * i)}, righe(9 + i).Split({" "c}, StringSplitOptions.RemoveEmptyEntries).Select(Function(v) CDbl(v)))
+                   Next
+                   Apri(copia)
+                   Assert.Empty(Messaggi)
+                   Assert.Equal(50, Forme.Form_base.Chart_time_x.Series(0).Points.Count)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Open_refuses_a_file_without_the_data_line()
+        Dim senza As String = ScriviSaf(50, Function(i) {1, 2, 3}, "####")
+        Esegui(Sub()
+                   Dim f = Forme.Form_SAF_conv
+                   f.Show()
+                   Rispondi(senza)
+                   Clicca(f.Button_apri)
+                   f.Close()
+                   Assert.Equal({"Data not found"}, Messaggi)
+               End Sub)
+    End Sub
+End Class

@@ -1,0 +1,126 @@
+Imports System.IO
+
+''' <summary>Jobs of the main window on a loaded file: start, Open, Save, Print, gain and zoom, EXIT.</summary>
+Public Class Principale
+
+    Private Shared Function Sinusoidi(n As Integer) As String
+        ' V at 80 Hz over an offset, N at 50 Hz, E at 20 Hz.
+        Return ScriviSaf(n, Function(i) {300 + 1000 * Math.Sin(2 * Math.PI * 80 * i / 500), 2000 * Math.Sin(2 * Math.PI * 50 * i / 500), -40 + 3000 * Math.Sin(2 * Math.PI * 20 * i / 500)})
+    End Function
+
+    <Fact>
+    Public Sub Start_reads_init_txt()
+        Dim init As String = Path.Combine(Path.GetDirectoryName(GetType(Form_base).Assembly.Location), "init.txt")
+        Esegui(Sub()
+                   File.WriteAllLines(init, {"1", "2", "3", "250"})
+                   Try
+                       Forme.Form_base = Nothing
+                       Forme.Form_base.Show()
+                       Assert.Equal("hours: 1   min: 2   seconds: 3", Forme.Form_base.Label_tempo.Text)
+                       Assert.True(Forme.Form_base.RadioButton_250.Checked)
+                   Finally
+                       File.Delete(init)
+                       Forme.Form_base.RadioButton_500.Checked = True
+                   End Try
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Open_plots_the_three_axes_less_their_mean()
+        Dim n As Integer = 600
+        Dim righe As String() = File.ReadAllLines(Sinusoidi(n)).Skip(9).ToArray()
+        Dim file_saf As String = Sinusoidi(n)
+        Esegui(Sub()
+                   Apri(file_saf)
+                   Dim b = Forme.Form_base
+                   ' Column V goes to the Z chart, N to Y, E to X.
+                   For Each caso In {(b.Chart_time_z, 0, graph_ampl_z), (b.Chart_time_y, 1, graph_ampl_y), (b.Chart_time_x, 2, graph_ampl_x)}
+                       Dim valori = righe.Select(Function(r) Double.Parse(r.Split(" "c)(caso.Item2), Globalization.CultureInfo.InvariantCulture)).ToArray()
+                       Dim media As Double = valori.Average()
+                       Dim punti = caso.Item1.Series(0).Points
+                       Assert.Equal(n, punti.Count)
+                       For i As Integer = 0 To n - 1
+                           Assert.Equal((valori(i) - media) * caso.Item3, punti(i).YValues(0), 1)
+                       Next
+                   Next
+                   Assert.Contains("Sampling Frequency  500 Hz", b.Label_dati_file.Text)
+                   Assert.Contains("15/12/2026  10.30", b.Label_dati_file.Text)
+                   Assert.StartsWith("Time 0.0 min", b.Label_dati_file.Text)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Open_refuses_a_file_that_lacks_a_key()
+        For Each chiave In {"SAMP_FREQ", "NDAT", "START_TIME", "SENSOR_TYPE", "CH0_ID", "CH1_ID", "CH2_ID", "####"}
+            Dim file_saf As String = ScriviSaf(1100, Function(i) {1, 2, 3}, chiave)
+            Esegui(Sub()
+                       Apri(file_saf)
+                       Assert.Equal({If(chiave = "####", "Data not found", chiave & " not found")}, Messaggi)
+                   End Sub)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Save_writes_the_Z_chart_as_JPEG()
+        Dim jpg As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".jpg")
+        Dim file_saf As String = Sinusoidi(1000)
+        Esegui(Sub()
+                   Apri(file_saf)
+                   Rispondi(jpg)
+                   Forme.Form_base.SalvaToolStripButton.PerformClick()
+                   Using immagine = Drawing.Image.FromFile(jpg)
+                       Assert.Equal(Drawing.Imaging.ImageFormat.Jpeg.Guid, immagine.RawFormat.Guid)
+                       Assert.Equal(Forme.Form_base.Chart_time_z.Size, immagine.Size)
+                   End Using
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Print_sends_the_Z_chart_to_the_printer()
+        Dim cartella As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
+        Dim prima As Integer = If(Directory.Exists(cartella), Directory.GetFiles(cartella).Length, 0)
+        Dim file_saf As String = Sinusoidi(1000)
+        Esegui(Sub()
+                   Apri(file_saf)
+                   Rispondi("OK")
+                   Forme.Form_base.StampaToolStripButton.PerformClick()
+               End Sub)
+        Dim limite As Date = Now.AddSeconds(30)
+        While Now < limite AndAlso Not (Directory.Exists(cartella) AndAlso Directory.GetFiles(cartella).Length > prima)
+            Threading.Thread.Sleep(500)
+        End While
+        Assert.True(Directory.GetFiles(cartella).Length > prima, "no PDF in " & cartella)
+    End Sub
+
+    <Fact>
+    Public Sub Gain_and_zoom_rescale_the_traces()
+        Dim file_saf As String = Sinusoidi(1000)
+        Esegui(Sub()
+                   Apri(file_saf)
+                   Dim b = Forme.Form_base
+                   For Each caso In {(b.Chart_time_x, b.NumericUpDown_x_zoom), (b.Chart_time_y, b.NumericUpDown_y_zoom), (b.Chart_time_z, b.NumericUpDown_Z_zoom)}
+                       Dim prima As Double = caso.Item1.Series(0).Points(5).YValues(0)
+                       caso.Item2.Value = 3
+                       Assert.Equal(3 * prima, caso.Item1.Series(0).Points(5).YValues(0), 1)
+                       caso.Item2.Value = 1
+                   Next
+                   b.RadioButton4.Checked = True
+                   Assert.Equal(0.1F, auto_gain_x(CInt(N_samples), Table))
+                   b.RadioButton1.Checked = True
+                   Assert.Equal(20000 / (Enumerable.Range(1, 998).Max(Function(i) Table(0, i)) - Enumerable.Range(1, 998).Min(Function(i) Table(0, i))), auto_gain_x(CInt(N_samples), Table), 3)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Exit_writes_init_txt_for_the_next_start()
+        Esegui(Sub()
+                   ore = 0 : minuti = 4 : secondi = 5 : Fs = 250
+                   save_init()
+                   ore = 9 : minuti = 9 : secondi = 9 : Fs = 0
+                   leggi_init()
+                   File.Delete(Path.Combine(Path.GetDirectoryName(GetType(Form_base).Assembly.Location), "init.txt"))
+                   Assert.Equal({0, 4, 5, 250}, {ore, minuti, secondi, Fs})
+                   Fs = 500
+               End Sub)
+    End Sub
+End Class
