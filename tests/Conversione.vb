@@ -6,7 +6,7 @@ Public Class Conversione
     <Fact>
     Public Sub Open_and_save_keep_the_header_and_write_whole_samples()
         Dim originale As String = ScriviSaf(50, Function(i) {i + 0.75, -i - 0.25, 2.5 * i})
-        Dim copia As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".saf")
+        Dim copia As String = NuovoFile(".saf")
         Esegui(Sub()
                    Dim f = Forme.Form_SAF_conv
                    f.Show()

@@ -44,7 +44,7 @@ Public Module Interfaccia
                                fatto.Set()
                            End Try
                        End Sub)
-            If Not fatto.Wait(TimeSpan.FromMinutes(5)) Then Throw New TimeoutException()
+            If Not fatto.Wait(TimeSpan.FromMinutes(2)) Then Throw New TimeoutException()
         End Using
         If errore IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(errore).Throw()
     End Sub
@@ -70,13 +70,26 @@ Public Module Interfaccia
         Next
     End Sub
 
+    Private visto As Form
+    Private apparso As Date
+    Private ReadOnly cartella As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "quasano_" & Process.GetCurrentProcess().Id)).FullName
+
+    ''' <summary>A new file name in this run's own folder.</summary>
+    Public Function NuovoFile(estensione As String) As String
+        Return IO.Path.Combine(cartella, Guid.NewGuid().ToString("N") & estensione)
+    End Function
+
     Private Sub Tick(sender As Object, e As EventArgs)
         If risposte.Count > 0 AndAlso TypeOf risposte.Peek() Is Action Then
             CType(risposte.Dequeue(), Action)()
             Exit Sub
         End If
-        Dim dialogo As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible AndAlso f.GetType().Assembly Is GetType(Form).Assembly)
-        If dialogo Is Nothing Then Exit Sub
+        Dim dialogo As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible AndAlso f.Modal AndAlso f.GetType().Assembly Is GetType(Form).Assembly)
+        ' Mono's file dialog fills its list from a worker thread and can deadlock if accepted while
+        ' it does: a dialog is answered once it has been up for half a second.
+        If dialogo IsNot visto Then visto = dialogo : apparso = Now
+        If dialogo Is Nothing OrElse Now < apparso.AddMilliseconds(500) Then Exit Sub
+        visto = Nothing
         Dim risposta As String = If(risposte.Count > 0, CStr(risposte.Dequeue()), Nothing)
         Dim testo As FieldInfo = dialogo.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
         If testo IsNot Nothing Then
@@ -84,13 +97,13 @@ Public Module Interfaccia
             Dim pulsanti = dialogo.Controls.OfType(Of Button)().ToList()
             Dim scelto As Button = pulsanti.FirstOrDefault(Function(b) b.Text = risposta)
             If scelto Is Nothing Then scelto = pulsanti.First()
-            scelto.PerformClick()
+            Clicca(scelto)
         Else
             If risposta IsNot Nothing AndAlso risposta.Contains("/") Then
                 Dim nome As ComboBox = Controlli(dialogo).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
                 nome.Text = risposta
             End If
-            CType(If(risposta Is Nothing OrElse risposta = "Cancel", dialogo.CancelButton, dialogo.AcceptButton), Button).PerformClick()
+            Clicca(CType(If(risposta Is Nothing OrElse risposta = "Cancel", dialogo.CancelButton, dialogo.AcceptButton), Button))
         End If
     End Sub
 
@@ -98,7 +111,9 @@ Public Module Interfaccia
         Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(Controlli(x)))
     End Function
 
-    ''' <summary>A click as the user makes it, for controls without PerformClick.</summary>
+    ''' <summary>
+    ''' A click as the user makes it; PerformClick does nothing on a button that cannot take the focus yet.
+    ''' </summary>
     Public Sub Clicca(c As Control)
         GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
     End Sub
@@ -114,7 +129,7 @@ Public Module Interfaccia
     ''' names a header key to leave out.
     ''' </summary>
     Public Function ScriviSaf(n As Integer, campione As Func(Of Integer, Double()), Optional chiave_assente As String = "", Optional fs As Integer = 500) As String
-        Dim percorso As String = IO.Path.Combine(IO.Path.GetTempPath(), "quasano_" & Guid.NewGuid().ToString("N") & ".saf")
+        Dim percorso As String = NuovoFile(".saf")
         Dim righe As New List(Of String) From {
             "SESAME ASCII data format (saf) v. 1    (this line must not be modified) ",
             "SAMP_FREQ =   " & fs, "NDAT =        " & n, "START_TIME =  15            12            2026          10            30",

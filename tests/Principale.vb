@@ -62,7 +62,7 @@ Public Class Principale
 
     <Fact>
     Public Sub Save_writes_the_Z_chart_as_JPEG()
-        Dim jpg As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".jpg")
+        Dim jpg As String = NuovoFile(".jpg")
         Dim file_saf As String = Sinusoidi(1000)
         Esegui(Sub()
                    Apri(file_saf)
