@@ -124,11 +124,11 @@ Module Comandi
             ' data_rx (20001 bytes) limits how large numbytes may be.
             byte2 = data_rx(i + 1)
             byte3 = data_rx(i + 2)
-            ' The first byte of each triple is the most significant. Values above 8388607 are made
-            ' negative by subtracting 16777217: 8388608 gives -8388609, and 16777215 gives -2.
+            ' The first byte of each triple is the most significant. Values above 8388607 are
+            ' two's-complement negatives: 8388608 gives -8388608, and 16777215 gives -1.
             dati_x(CInt(i_loop)) = byte3 + (byte2 * 256) + (byte1 * 65536)
             If dati_x(i_loop) > 8388607 Then
-                dati_x(i_loop) = -16777216 + dati_x(i_loop) - 1
+                dati_x(i_loop) = -16777216 + dati_x(i_loop)
             End If
 
             REM GEOPHONE_NUMBER
@@ -137,7 +137,7 @@ Module Comandi
             byte3 = data_rx(i + 5)
             dati_y(i_loop) = byte3 + (byte2 * 256) + (byte1 * 65536)
             If dati_y(i_loop) > 8388607 Then
-                dati_y(i_loop) = -16777216 + dati_y(i_loop) - 1
+                dati_y(i_loop) = -16777216 + dati_y(i_loop)
             End If
 
             REM GEOPHONE_NUMBER
@@ -146,7 +146,7 @@ Module Comandi
             byte3 = data_rx(i + 8)
             dati_z(i_loop) = byte3 + (byte2 * 256) + (byte1 * 65536)
             If dati_z(i_loop) > 8388607 Then
-                dati_z(i_loop) = -16777216 + dati_z(i_loop) - 1
+                dati_z(i_loop) = -16777216 + dati_z(i_loop)
             End If
 
             i_loop = i_loop + 1

@@ -59,6 +59,8 @@ Public Class Form_COM
             MsgBox("Port Number correct")
             Form_base.RS485_ToolStrip.Enabled = False
 
+            ' Under Mono hiding does not end ShowDialog; a DialogResult does, as on Windows.
+            DialogResult = DialogResult.OK
             Hide()
             ' Reset_micro blocks in a DoEvents loop until its wait ends, so the form is hidden
             ' first.

@@ -670,9 +670,9 @@ ad: Fs = 500 : NO_DC = False
             Print(1, "####--------------------------------" & vbCrLf)
 
             For ua = 0 To N_camp
-                ' Column order V, N, E follows CH0_ID to CH2_ID, so Table row 2 goes first. Int
-                ' rounds toward negative infinity, so -2.5 becomes -3.
-                Print(1, Int(Table(2, ua)), Int(Table(0, ua)), Int(Table(1, ua)) & vbCrLf)
+                ' Column order V, N, E follows CH0_ID to CH2_ID: Table rows 2, 1, 0, as Open reads
+                ' them. Int rounds toward negative infinity, so -2.5 becomes -3.
+                Print(1, Int(Table(2, ua)), Int(Table(1, ua)), Int(Table(0, ua)) & vbCrLf)
             Next
 
             FileClose(1)
