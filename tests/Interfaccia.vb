@@ -62,7 +62,7 @@ Public Module Interfaccia
     ''' <summary>
     ''' Queues answers: a path for a file dialog, the caption of the button to press in a message
     ''' box or page set-up ("OK", "Yes", "No", "Cancel"), or an Action to run inside the modal loop
-    ''' that is up. A dialog with no answer left is cancelled (a message box gets its first button).
+    ''' of the form that is up. A dialog with no answer left is cancelled (a message box gets its first button).
     ''' </summary>
     Public Sub Rispondi(ParamArray valori() As Object)
         For Each v In valori
@@ -80,15 +80,21 @@ Public Module Interfaccia
     End Function
 
     Private Sub Tick(sender As Object, e As EventArgs)
+        ' Answers go to a modal form once it has been up for half a second: Mono's file dialog fills
+        ' its list from a worker thread and can deadlock if accepted while it does, and a form's Load
+        ' must have run before an Action works on it.
+        Dim modale As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible AndAlso f.Modal)
+        If modale IsNot visto Then visto = modale : apparso = Now
+        If modale Is Nothing OrElse Now < apparso.AddMilliseconds(500) Then Exit Sub
         If risposte.Count > 0 AndAlso TypeOf risposte.Peek() Is Action Then
-            CType(risposte.Dequeue(), Action)()
+            ' Run outside this Tick: Mono does not tick again while a Tick runs, and the Action may
+            ' open a dialog of its own.
+            visto = Nothing
+            modale.BeginInvoke(CType(risposte.Dequeue(), Action))
             Exit Sub
         End If
-        Dim dialogo As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible AndAlso f.Modal AndAlso f.GetType().Assembly Is GetType(Form).Assembly)
-        ' Mono's file dialog fills its list from a worker thread and can deadlock if accepted while
-        ' it does: a dialog is answered once it has been up for half a second.
-        If dialogo IsNot visto Then visto = dialogo : apparso = Now
-        If dialogo Is Nothing OrElse Now < apparso.AddMilliseconds(500) Then Exit Sub
+        If modale.GetType().Assembly IsNot GetType(Form).Assembly Then Exit Sub
+        Dim dialogo As Form = modale
         visto = Nothing
         Dim risposta As String = If(risposte.Count > 0, CStr(risposte.Dequeue()), Nothing)
         Dim testo As FieldInfo = dialogo.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
