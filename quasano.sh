@@ -15,10 +15,14 @@ if ! lpstat -p PDF >/dev/null 2>&1; then
     lpadmin -p PDF -v cups-pdf:/ -E -P /usr/share/ppd/cups-pdf/CUPS-PDF_opt.ppd 2>/dev/null
     lpadmin -d PDF
 fi
-export DISPLAY=${DISPLAY:-:99}
-if [ ! -e "/tmp/.X11-unix/X${DISPLAY#:}" ]; then
-    Xvfb "$DISPLAY" -screen 0 1600x1000x24 >/dev/null 2>&1 &
-    sleep 2
+# Without a display of its own the program gets Xvfb on :99.
+if [ -z "${DISPLAY:-}" ]; then
+    export DISPLAY=:99
+    if ! pgrep -f "Xvfb :99" >/dev/null; then
+        rm -f /tmp/.X99-lock /tmp/.X11-unix/X99
+        Xvfb :99 -screen 0 1600x1000x24 >/dev/null 2>&1 &
+        sleep 2
+    fi
 fi
 # MONO_IOMAP: the program names init.txt with a backslash.
 export MONO_IOMAP=all FONTCONFIG_FILE="$PWD/fonts.conf"
