@@ -25,7 +25,7 @@ Public Class Form_SAF_conv
         ' As the main window's Open: the count is the last seven characters of the NDAT line.
         N_samples = CSng(Strings.Right(Array.Find(righe, Function(r) Mid(r, 1, 4) = "NDAT"), 7))
         ReDim Table(3, N_samples)
-        For k = 0 To Math.Min(N_samples, righe.Length - fine_header - 1) - 1
+        For k = 0 To N_samples - 1
             colonne = righe(fine_header + 1 + k).Split(New Char() {" "c, vbTab}, StringSplitOptions.RemoveEmptyEntries)
             Table(0, k) = CSng(colonne(0))
             Table(1, k) = CSng(colonne(1))
