@@ -23,10 +23,6 @@ Public Class Hvsr
         Clicca(Forme.Form_base.Button_RS_settori)
     End Sub
 
-    Private Shared Function Picco(serie As DataVisualization.Charting.Series) As Double
-        Return serie.Points.OrderByDescending(Function(p) p.YValues(0)).First().XValue
-    End Function
-
     <Fact>
     Public Sub End_computes_the_HVSR_peaking_at_the_horizontal_sine()
         Esegui(Sub()

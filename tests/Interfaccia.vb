@@ -94,24 +94,28 @@ Public Module Interfaccia
             Exit Sub
         End If
         If modale.GetType().Assembly IsNot GetType(Form).Assembly Then Exit Sub
-        Dim dialogo As Form = modale
         visto = Nothing
         Dim risposta As String = If(risposte.Count > 0, CStr(risposte.Dequeue()), Nothing)
-        Dim testo As FieldInfo = dialogo.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+        Dim testo As FieldInfo = modale.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
         If testo IsNot Nothing Then
-            Messaggi.Add(CStr(testo.GetValue(dialogo)))
-            Dim pulsanti = dialogo.Controls.OfType(Of Button)().ToList()
+            Messaggi.Add(CStr(testo.GetValue(modale)))
+            Dim pulsanti = modale.Controls.OfType(Of Button)().ToList()
             Dim scelto As Button = pulsanti.FirstOrDefault(Function(b) b.Text = risposta)
             If scelto Is Nothing Then scelto = pulsanti.First()
             Clicca(scelto)
         Else
             If risposta IsNot Nothing AndAlso risposta.Contains("/") Then
-                Dim nome As ComboBox = Controlli(dialogo).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                Dim nome As ComboBox = Controlli(modale).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
                 nome.Text = risposta
             End If
-            Clicca(CType(If(risposta Is Nothing OrElse risposta = "Cancel", dialogo.CancelButton, dialogo.AcceptButton), Button))
+            Clicca(CType(If(risposta Is Nothing OrElse risposta = "Cancel", modale.CancelButton, modale.AcceptButton), Button))
         End If
     End Sub
+
+    ''' <summary>The X value where the series is highest, as the frequency of a spectrum's peak.</summary>
+    Public Function Picco(serie As DataVisualization.Charting.Series) As Double
+        Return serie.Points.OrderByDescending(Function(p) p.YValues(0)).First().XValue
+    End Function
 
     Private Function Controlli(c As Control) As IEnumerable(Of Control)
         Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(Controlli(x)))

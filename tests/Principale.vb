@@ -28,8 +28,8 @@ Public Class Principale
     <Fact>
     Public Sub Open_plots_the_three_axes_less_their_mean()
         Dim n As Integer = 600
-        Dim righe As String() = File.ReadAllLines(Sinusoidi(n)).Skip(9).ToArray()
         Dim file_saf As String = Sinusoidi(n)
+        Dim righe As String() = File.ReadAllLines(file_saf).Skip(9).ToArray()
         Esegui(Sub()
                    Apri(file_saf)
                    Dim b = Forme.Form_base
@@ -123,7 +123,7 @@ Public Class Principale
                                       For Each asse In {s.RadioButton_x, s.RadioButton_y, s.RadioButton_z}
                                           asse.Checked = True
                                           Clicca(s.Button_evaluate)
-                                          picchi.Add(s.Chart_centrale.Series(N_spettro).Points.OrderByDescending(Function(p) p.YValues(0)).First().XValue)
+                                          picchi.Add(Picco(s.Chart_centrale.Series(N_spettro)))
                                       Next
                                       ' Past 32 spectra the chart must be cleaned first.
                                       N_spettro = 32
