@@ -8,7 +8,7 @@
 ' - 0x80 asks for one block: 40 frames of 9 bytes, x then y then z, each a 24-bit big-endian
 '   two's-complement count, ready after 40 samples' time at the set rate; DataReceived is raised,
 '   on a worker thread as the real port does, once BytesToRead reaches ReceivedBytesThreshold.
-' The counts come from the text file named by the environment variable QUASANO_CONTEGGI (three
+' The counts come from the text file named by the environment variable CONTEGGI (three
 ' whole-number columns x, y, z, read in turn and again from the top); without it, three sines.
 Imports System.ComponentModel
 Imports System.Threading
@@ -84,7 +84,7 @@ Namespace Global.System.IO.Ports
             If Not New Global.Microsoft.VisualBasic.Devices.Ports().SerialPortNames.Contains(nome) Then
                 Throw New IOException("The port '" & nome & "' does not exist.")
             End If
-            Dim percorso As String = Environment.GetEnvironmentVariable("QUASANO_CONTEGGI")
+            Dim percorso As String = Environment.GetEnvironmentVariable("CONTEGGI")
             If Not String.IsNullOrEmpty(percorso) Then
                 conteggi = File.ReadAllLines(percorso).Where(Function(r) r.Trim() <> "").Select(Function(r) r.Split({" "c, ControlChars.Tab}, StringSplitOptions.RemoveEmptyEntries).Select(Function(v) CInt(v)).ToArray()).ToList()
             End If

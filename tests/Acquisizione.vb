@@ -12,7 +12,7 @@ Public Class Acquisizione
     Private Shared Sub Collega()
         Dim file_conteggi As String = NuovoFile(".txt")
         File.WriteAllLines(file_conteggi, conteggi.Select(Function(c) String.Join(" ", c)))
-        Environment.SetEnvironmentVariable("QUASANO_CONTEGGI", file_conteggi)
+        Environment.SetEnvironmentVariable("CONTEGGI", file_conteggi)
         NuovaFinestra()
         Rispondi(CType(Sub() Forme.Form_COM.ListBox1.SelectedItem = porta, Action), "OK")
         Forme.Form_base.RS485_ToolStrip.PerformClick()

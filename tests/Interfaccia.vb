@@ -72,7 +72,7 @@ Public Module Interfaccia
 
     Private visto As Form
     Private apparso As Date
-    Private ReadOnly cartella As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "quasano_" & Process.GetCurrentProcess().Id)).FullName
+    Private ReadOnly cartella As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "prove_" & Process.GetCurrentProcess().Id)).FullName
 
     ''' <summary>A new file name in this run's own folder.</summary>
     Public Function NuovoFile(estensione As String) As String

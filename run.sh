@@ -1,6 +1,6 @@
 #!/usr/bin/env bash
-# Prepares a Debian machine for the program and then runs the tests (./quasano.sh test) or starts
-# the program (./quasano.sh start): Mono, a virtual display (Xvfb), a PDF printer (CUPS with
+# Prepares a Debian machine for the program and then runs the tests (./run.sh test) or starts
+# the program (./run.sh start): Mono, a virtual display (Xvfb), a PDF printer (CUPS with
 # cups-pdf, output in ~/PDF) and fonts with the designer's metrics.
 set -euo pipefail
 cd "$(dirname "$0")"
@@ -29,8 +29,8 @@ export MONO_IOMAP=all FONTCONFIG_FILE="$PWD/fonts.conf"
 case "${1:-}" in
     test)
         esito=0
-        dotnet test tests 2>&1 | tee /tmp/quasano-test.log || esito=$?
-        riga=$(grep -E "^(Passed|Failed)!" /tmp/quasano-test.log | tail -1)
+        dotnet test tests 2>&1 | tee /tmp/run-test.log || esito=$?
+        riga=$(grep -E "^(Passed|Failed)!" /tmp/run-test.log | tail -1)
         echo "$(sed -E 's/.*Passed: *([0-9]+).*/\1/' <<<"$riga") passed, $(sed -E 's/.*Failed: *([0-9]+).*/\1/' <<<"$riga") failed"
         exit $esito ;;
     start)
