@@ -913,22 +913,22 @@ dopo_chiusura:
                 Table(2, ind_file) = Table(2, ind_file) - Max_z
             Next
 
-            ' A running sum per axis with no division by Fs. Table_int(·,0) stays 0, so the sum
-            ' starts from zero: 1, 2, -1 become 1, 3, 2.
+            ' A running sum per axis with no division by Fs. Table_int(·,k+1) holds the sum of
+            ' samples 0..k and Table_int(·,0) stays 0: 1, 2, -1 become 1, 3, 2.
             If sensor_type = "accelerometer" Then
 
                 ReDim Table_int(3, N_samples)
 
-                For ind_file = 1 To N_samples
-                    Table_int(0, ind_file) = Table_int(0, ind_file - 1) + Table(0, ind_file)
-                    Table_int(1, ind_file) = Table_int(1, ind_file - 1) + Table(1, ind_file)
-                    Table_int(2, ind_file) = Table_int(2, ind_file - 1) + Table(2, ind_file)
+                For ind_file = 0 To N_samples - 1
+                    Table_int(0, ind_file + 1) = Table_int(0, ind_file) + Table(0, ind_file)
+                    Table_int(1, ind_file + 1) = Table_int(1, ind_file) + Table(1, ind_file)
+                    Table_int(2, ind_file + 1) = Table_int(2, ind_file) + Table(2, ind_file)
                 Next
 
-                For ind_file = 1 To N_samples
-                    Table(0, ind_file) = Table_int(0, ind_file)
-                    Table(1, ind_file) = Table_int(1, ind_file)
-                    Table(2, ind_file) = Table_int(2, ind_file)
+                For ind_file = 0 To N_samples - 1
+                    Table(0, ind_file) = Table_int(0, ind_file + 1)
+                    Table(1, ind_file) = Table_int(1, ind_file + 1)
+                    Table(2, ind_file) = Table_int(2, ind_file + 1)
                 Next
             End If
 

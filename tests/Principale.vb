@@ -50,6 +50,18 @@ Public Class Principale
     End Sub
 
     <Fact>
+    Public Sub Open_of_an_accelerometer_file_plots_the_running_sum_from_sample_0()
+        ' A step of 1000 then zeros: less their mean, 999 then -1s, whose running sum falls to 0.
+        Dim file_saf As String = ScriviSaf(1000, Function(i) If(i = 0, {1000.0, 1000, 1000}, {0.0, 0, 0}))
+        File.WriteAllText(file_saf, File.ReadAllText(file_saf).Replace("seismometer", "accelerometer"))
+        Esegui(Sub()
+                   Apri(file_saf)
+                   Dim punti = Forme.Form_base.Chart_time_x.Series(0).Points
+                   Assert.Equal(Enumerable.Range(0, 1000).Select(Function(i) CDbl(999 - i)), punti.Select(Function(p) Math.Round(p.YValues(0) / graph_ampl_x, 3)))
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Open_refuses_a_file_that_lacks_a_key()
         For Each chiave In {"SAMP_FREQ", "NDAT", "START_TIME", "SENSOR_TYPE", "CH0_ID", "CH1_ID", "CH2_ID", "####"}
             Dim file_saf As String = ScriviSaf(1100, Function(i) {1, 2, 3}, chiave)
