@@ -45,6 +45,7 @@ Partial Class Form_SAF_conv
         Me.Button_salva.Size = New System.Drawing.Size(120, 30)
         Me.Button_salva.TabIndex = 1
         Me.Button_salva.Text = "Save SAF"
+        Me.Button_salva.Enabled = False
         Me.Button_salva.UseVisualStyleBackColor = True
         '
         'Label_file

@@ -13,12 +13,14 @@ Public Class Form_SAF_conv
         If OpenFileDialog1.FileName = "" Then Exit Sub
         righe = System.IO.File.ReadAllLines(OpenFileDialog1.FileName)
 
-        ' fine_header is the index of the data line; the samples follow it.
-        fine_header = Array.IndexOf(righe, "####--------------------------------")
-        If fine_header < 0 Then
+        ' fine_header is the index of the data line; the samples follow it. A file without it
+        ' leaves what the last good file stored.
+        k = Array.IndexOf(righe, "####--------------------------------")
+        If k < 0 Then
             MsgBox("Data not found", MsgBoxStyle.OkOnly)
             Exit Sub
         End If
+        fine_header = k
         ReDim Linee_lette(fine_header)
         Array.Copy(righe, Linee_lette, fine_header + 1)
 
@@ -32,6 +34,7 @@ Public Class Form_SAF_conv
             Table(2, k) = CSng(colonne(2))
         Next
         Label_file.Text = OpenFileDialog1.SafeFileName
+        Button_salva.Enabled = True
     End Sub
 
     Private Sub Button_salva_Click(sender As Object, e As EventArgs) Handles Button_salva.Click

@@ -27,15 +27,24 @@ Public Class Conversione
     End Sub
 
     <Fact>
-    Public Sub Open_refuses_a_file_without_the_data_line()
+    Public Sub A_file_without_the_data_line_is_refused_and_Save_writes_the_last_good_one()
+        Dim buono As String = ScriviSaf(20, Function(i) {i, 2 * i, 3 * i})
         Dim senza As String = ScriviSaf(50, Function(i) {1, 2, 3}, "####")
+        Dim copia As String = NuovoFile(".saf")
         Esegui(Sub()
                    Dim f = Forme.Form_SAF_conv
                    f.Show()
-                   Rispondi(senza)
-                   Clicca(f.Button_apri)
+                   For Each percorso In {buono, senza}
+                       Rispondi(percorso)
+                       Clicca(f.Button_apri)
+                   Next
+                   Rispondi(copia)
+                   Clicca(f.Button_salva)
                    f.Close()
                    Assert.Equal({"Data not found"}, Messaggi)
+                   Dim righe As String() = File.ReadAllLines(copia)
+                   Assert.Equal(File.ReadAllLines(buono).Take(9), righe.Take(9))
+                   Assert.Equal({19.0, 38, 57}, righe(28).Split({" "c}, StringSplitOptions.RemoveEmptyEntries).Select(Function(v) CDbl(v)))
                End Sub)
     End Sub
 End Class
