@@ -233,8 +233,6 @@ Public Class Form_Spettro
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Button_HVSR.Enabled = True
         Form_base.GroupBox_ACQ.Enabled = True
-        ' Under Mono hiding does not end ShowDialog; a DialogResult does, as on Windows.
-        DialogResult = DialogResult.Cancel
         Me.Hide()
         Form_HVSR_resoconto.Hide()
         ripeti_HVSR = False

@@ -309,7 +309,7 @@ Public Class Form_base
     Private Sub SPETTRO_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SPETTRO.Click
         SPETTRO.BorderStyle = BorderStyle.FixedSingle
         N_spettro = 0
-        Form_Spettro.ShowDialog()
+        Form_Spettro.Show()
     End Sub
 
     ''' <summary>
@@ -1113,6 +1113,8 @@ dopo_chiusura:
         Application.DoEvents()
         Form_Spettro.Button_evaluate.Enabled = False
         Form_Spettro.Button_HVSR.Enabled = False
+        ' A new END leaves no window out; Chi Square's EVALUATE sets them again.
+        Array.Clear(elimina_settore, 0, elimina_settore.Length)
         evaluate_HVSR()
     End Sub
 

@@ -1084,6 +1084,8 @@ ad: Fs = 500 : NO_DC = False
 
 
         Form_base.Chart_time_z.Series.Clear() : Form_base.Chart_time_x.Series.Clear() : Form_base.Chart_time_y.Series.Clear()
+        ' The marks go with their series, so no window stays marked.
+        N_settore = 0
         For k = 0 To max_N_settori + 1
             Form_base.Chart_time_z.Series.Add(New System.Windows.Forms.DataVisualization.Charting.Series(k))
             Form_base.Chart_time_x.Series.Add(New System.Windows.Forms.DataVisualization.Charting.Series(k))
@@ -1145,7 +1147,8 @@ ad: Fs = 500 : NO_DC = False
 
         Form_Spettro.Chart_HVSR.Series.Clear()
 
-        ua = (2 ^ 23) * opacita * 255 / 100
+        ' The alpha of the window curves: 0 to 255 for 0 to 100 %.
+        ua = opacita * 255 / 100
 
 
         Try
@@ -1156,7 +1159,7 @@ ad: Fs = 500 : NO_DC = False
                 Form_Spettro.Chart_HVSR.Series.Add(New System.Windows.Forms.DataVisualization.Charting.Series(k))
                 Form_Spettro.Chart_HVSR.Series(k).ChartType = Windows.Forms.DataVisualization.Charting.SeriesChartType.FastLine
 
-                Form_Spettro.Chart_HVSR.Series(k).Color = Color.FromArgb(ua + RGB(CInt(255 * Rnd()), CInt(255 * Rnd()), CInt(255 * Rnd())))
+                Form_Spettro.Chart_HVSR.Series(k).Color = Color.FromArgb(ua, Color.FromArgb(RGB(CInt(255 * Rnd()), CInt(255 * Rnd()), CInt(255 * Rnd()))))
 
                 Form_Spettro.Chart_HVSR.Series(k).BorderWidth = 1
 
@@ -1600,9 +1603,10 @@ fine:
 
 
 
-        f_min = (larghezza_settori_spettro / 4) * 0.5 * f0 / Fs
+        ' HV bin k lies at k * Fs / L, so the band 0.5 * f0 to 2 * f0 runs over these bins.
+        f_min = larghezza_settori_spettro * 0.5 * f0 / Fs
 
-        f_max = (larghezza_settori_spettro / 4) * 2 * f0 / Fs
+        f_max = larghezza_settori_spettro * 2 * f0 / Fs
         ' Condition three starts as passed and fails if any standard deviation in the range
         ' reaches 2, or 3 when f0 is 0.5 or less.
         Sesame_factor(2) = True : Form_SESAME_Cond.CheckBox3.BackColor = Color.Green : Form_SESAME_Cond.CheckBox3.Checked = True

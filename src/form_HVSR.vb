@@ -12,9 +12,8 @@ Public Class form_HVSR
         ' With no file loaded evaluate_HVSR says "No File !".
         If N_samples = 0 Then evaluate_HVSR() : Exit Sub
         filtra_segnale_tempo()
-        ' Form_Spettro was shown with ShowDialog: ending it, as its EXIT does, gives the main window
-        ' back for the selection.
-        Form_Spettro.DialogResult = DialogResult.Cancel
+        ' Hiding the spectrum window, as its EXIT does, leaves the time charts free for the selection.
+        Form_Spettro.Hide()
         Form_base.GroupBox_settori.Visible = True
         Form_base.Timer_blink.Enabled = True
     End Sub

@@ -10,17 +10,19 @@ Public Class Hvsr
         Return ScriviSaf(49152, Function(i) {300 * (caso.NextDouble() - 0.5), 1000 * Math.Sin(2 * Math.PI * 262 * i / 16384) + 100 * (caso.NextDouble() - 0.5), 1000 * Math.Cos(2 * Math.PI * 262 * i / 16384) + 100 * (caso.NextDouble() - 0.5)})
     End Function
 
-    ''' <summary>Open, PROCESSING, HVSR, the filters' button: the window selection is up.</summary>
+    ''' <summary>Open, PROCESSING, then HVSR and the filters' button: the window selection is up.</summary>
     Private Shared Sub Selezione()
         Apri(registrazione)
-        Array.Clear(elimina_settore, 0, elimina_settore.Length)
-        Rispondi(CType(Sub()
-                           Clicca(Forme.Form_Spettro.Button_HVSR)
-                           Clicca(Forme.form_HVSR.Button_sel_settori)
-                       End Sub, Action))
         Clicca(Forme.Form_base.SPETTRO)
+        DiNuovo()
+    End Sub
+
+    ''' <summary>HVSR and the filters' button on the spectrum window, which leaves the time charts free.</summary>
+    Private Shared Sub DiNuovo()
+        Clicca(Forme.Form_Spettro.Button_HVSR)
+        Clicca(Forme.form_HVSR.Button_sel_settori)
         Assert.True(Forme.Form_base.GroupBox_settori.Visible)
-        Clicca(Forme.Form_base.Button_RS_settori)
+        Assert.False(Forme.Form_Spettro.Visible)
     End Sub
 
     <Fact>
@@ -33,14 +35,19 @@ Public Class Hvsr
                    Assert.Equal(4, s.Chart_HVSR.Series.Count)
                    Assert.Equal(8, Picco(s.Chart_HVSR.Series(0)), 0)
                    Assert.Equal(8, Picco(s.Chart_Spettri_XYZ.Series(0)), 0)
-                   ' Redraw with another maximum frequency and opacity gives the same mean curve.
+                   ' Redraw with another maximum frequency and full opacity gives the same mean curve.
                    Dim massimo As Double = s.Chart_HVSR.Series(0).Points.Max(Function(p) p.YValues(0))
                    s.NumericUpDown_HVSR.Value = 60
-                   s.NumericUpDown_opacita.Value = 90
+                   s.NumericUpDown_opacita.Value = 100
                    Clicca(s.Button2)
                    Assert.Equal(60, s.Chart_HVSR.ChartAreas(0).AxisX.Maximum)
                    Assert.Equal(massimo, s.Chart_HVSR.Series(0).Points.Max(Function(p) p.YValues(0)), 3)
                    Assert.Equal(60, s.Chart_HVSR.Series(0).Points.Last().XValue, 0)
+                   Assert.Equal({255, 255, 255}, s.Chart_HVSR.Series.Skip(1).Select(Function(c) CInt(c.Color.A)))
+                   ' EXIT, then PROCESSING again: the spectrum window is up and usable.
+                   Clicca(s.Button1)
+                   Clicca(Forme.Form_base.SPETTRO)
+                   Assert.True(s.Visible AndAlso s.Enabled AndAlso s.Button_evaluate.Enabled)
                    s.Hide()
                End Sub)
     End Sub
@@ -58,6 +65,10 @@ Public Class Hvsr
                    Assert.Equal(Table_f(0, 0), settori_per_spettro_x(0, 0))
                    Assert.Equal(Table_f(0, 25000), settori_per_spettro_x(1, 0))
                    Assert.Equal(Table_f(2, 25000 + 16383), settori_per_spettro_z(1, 16383))
+                   ' Opening the file again leaves no window marked.
+                   Selezione()
+                   Clicca(Forme.Form_base.Button_Fine_sel_settori)
+                   Assert.Equal(3, N_sub_pezzi)
                    Forme.Form_Spettro.Hide()
                End Sub)
     End Sub
@@ -99,7 +110,11 @@ Public Class Hvsr
                    Assert.Equal("2", Forme.Form_Spettro.Label_num_finestre.Text)
                    Assert.NotEqual(prima(300), HVm(300))
                    Assert.Equal((HV(0, 300) + HV(2, 300)) / 2, HVm(300), 3)
-                   Array.Clear(elimina_settore, 0, elimina_settore.Length)
+                   ' A new END, from the result's HVSR button, leaves no window out.
+                   DiNuovo()
+                   Clicca(Forme.Form_base.Button_Fine_sel_settori)
+                   Assert.Equal("3", Forme.Form_Spettro.Label_num_finestre.Text)
+                   Assert.Equal((HV(0, 300) + HV(1, 300) + HV(2, 300)) / 3, HVm(300), 3)
                    Forme.Form_Spettro.Hide()
                End Sub)
     End Sub
@@ -110,12 +125,14 @@ Public Class Hvsr
                    Selezione()
                    Clicca(Forme.Form_base.Button_Fine_sel_settori)
                    Dim s = Forme.Form_Spettro
-                   For Each caso In {(8.0F, "SESAME Conditions Satisfied", Drawing.Color.Green), (0.2F, "SESAME Conditions Not Satisfied", Drawing.Color.Red)}
+                   ' Criterion 3 looks at 0.5 f0 to 2 f0: the 8 Hz peak is in that band for f0 = 8, not for 32.
+                   Dim verde = Drawing.Color.Green, rosso = Drawing.Color.Red
+                   For Each caso In {(32.0F, "SESAME Conditions Satisfied", verde, verde), (8.0F, "SESAME Conditions Not Satisfied", verde, rosso), (0.2F, "SESAME Conditions Not Satisfied", rosso, verde)}
                        f0 = caso.Item1
                        Clicca(s.Button_SESAME_verify)
                        Assert.Equal(caso.Item2, Forme.Form_HVSR_resoconto.Label_sesame.Text)
                        Assert.True(Forme.Form_HVSR_resoconto.Visible)
-                       Assert.Equal(caso.Item3, Forme.Form_SESAME_Cond.CheckBox1.BackColor)
+                       Assert.Equal({caso.Item3, caso.Item4}, {Forme.Form_SESAME_Cond.CheckBox1.BackColor, Forme.Form_SESAME_Cond.CheckBox3.BackColor})
                    Next
                    Clicca(Forme.Form_HVSR_resoconto.Button1)
                    Assert.True(Forme.Form_SESAME_Cond.Visible)

@@ -124,35 +124,31 @@ Public Class Principale
     End Sub
 
     <Fact>
-    Public Sub Evaluate_Spectrum_peaks_at_each_axis_sine_and_EXIT_gives_the_main_window_back()
+    Public Sub Evaluate_Spectrum_peaks_at_each_axis_sine_and_EXIT_hides_the_window()
         Dim file_saf As String = Sinusoidi(4096)
-        Dim picchi As New List(Of Double)
-        Dim messaggi_spettro As New List(Of String)
         Esegui(Sub()
                    Apri(file_saf)
-                   Rispondi(CType(Sub()
-                                      Dim s = Forme.Form_Spettro
-                                      For Each asse In {s.RadioButton_x, s.RadioButton_y, s.RadioButton_z}
-                                          asse.Checked = True
-                                          Clicca(s.Button_evaluate)
-                                          picchi.Add(Picco(s.Chart_centrale.Series(N_spettro)))
-                                      Next
-                                      ' Past 32 spectra the chart must be cleaned first.
-                                      N_spettro = 32
-                                      Clicca(s.Button_evaluate)
-                                      messaggi_spettro.AddRange(Messaggi)
-                                      Clicca(s.Button_clean)
-                                      Clicca(s.Button_evaluate)
-                                      Assert.Equal(1, N_spettro)
-                                      Assert.NotEmpty(s.Chart_centrale.Series(1).Points)
-                                      Clicca(s.Button1)
-                                  End Sub, Action))
                    Clicca(Forme.Form_base.SPETTRO)
-                   Assert.False(Forme.Form_Spettro.Visible)
+                   Dim s = Forme.Form_Spettro
+                   Dim picchi As New List(Of Double)
+                   For Each asse In {s.RadioButton_x, s.RadioButton_y, s.RadioButton_z}
+                       asse.Checked = True
+                       Clicca(s.Button_evaluate)
+                       picchi.Add(Picco(s.Chart_centrale.Series(N_spettro)))
+                   Next
+                   ' X carries 20 Hz, Y 50 Hz, Z 80 Hz; bins are 500 / 4096 Hz apart.
+                   Assert.Equal({20.0, 50.0, 80.0}, picchi.Select(Function(f) Math.Round(f)))
+                   ' Past 32 spectra the chart must be cleaned first.
+                   N_spettro = 32
+                   Clicca(s.Button_evaluate)
+                   Assert.Equal({"Clear Chart to Proceed"}, Messaggi)
+                   Clicca(s.Button_clean)
+                   Clicca(s.Button_evaluate)
+                   Assert.Equal(1, N_spettro)
+                   Assert.NotEmpty(s.Chart_centrale.Series(1).Points)
+                   Clicca(s.Button1)
+                   Assert.False(s.Visible)
                End Sub)
-        ' X carries 20 Hz, Y 50 Hz, Z 80 Hz; bins are 500 / 4096 Hz apart.
-        Assert.Equal({20.0, 50.0, 80.0}, picchi.Select(Function(f) Math.Round(f)))
-        Assert.Equal({"Clear Chart to Proceed"}, messaggi_spettro)
     End Sub
 
     <Fact>
