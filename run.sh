@@ -15,14 +15,13 @@ if ! lpstat -p PDF >/dev/null 2>&1; then
     lpadmin -p PDF -v cups-pdf:/ -E -P /usr/share/ppd/cups-pdf/CUPS-PDF_opt.ppd 2>/dev/null
     lpadmin -d PDF
 fi
-# Without a display of its own the program gets Xvfb on :99.
-if [ -z "${DISPLAY:-}" ]; then
-    export DISPLAY=:99
-    if ! pgrep -f "Xvfb :99" >/dev/null; then
-        rm -f /tmp/.X99-lock /tmp/.X11-unix/X99
-        Xvfb :99 -screen 0 1600x1000x24 >/dev/null 2>&1 &
-        sleep 2
-    fi
+# The tests get a virtual display (Xvfb) of their own, and so does the program without one. Xvfb
+# takes the first free number and writes it once it takes connections.
+if [ "${1:-}" = test ] || [ -z "${DISPLAY:-}" ]; then
+    exec 3< <(Xvfb -displayfd 1 -screen 0 1600x1000x24 2>/tmp/xvfb.log)
+    xvfb=$!
+    read -t 30 -u 3 numero || { echo "Xvfb did not start:" >&2; cat /tmp/xvfb.log >&2; exit 1; }
+    export DISPLAY=:$numero
 fi
 # MONO_IOMAP: the program names init.txt with a backslash.
 export MONO_IOMAP=all FONTCONFIG_FILE="$PWD/fonts.conf"
@@ -30,6 +29,7 @@ case "${1:-}" in
     test)
         esito=0
         dotnet test tests 2>&1 | tee /tmp/run-test.log || esito=$?
+        kill "$xvfb" 2>/dev/null || true
         riga=$(grep -E "^(Passed|Failed)!" /tmp/run-test.log | tail -1)
         echo "$(sed -E 's/.*Passed: *([0-9]+).*/\1/' <<<"$riga") passed, $(sed -E 's/.*Failed: *([0-9]+).*/\1/' <<<"$riga") failed"
         exit $esito ;;

@@ -13,6 +13,8 @@ Public Module Interfaccia
     Private ReadOnly lavori As New BlockingCollection(Of Action)
     Private filo As Thread
     Private ReadOnly risposte As New Queue(Of Object)
+    ''' <summary>Why the forms' thread is out of use: it ended (no display, say) or a test held it.</summary>
+    Private guasto As Exception
     ''' <summary>The texts of the message boxes shown, in order.</summary>
     Public ReadOnly Messaggi As New List(Of String)
 
@@ -31,6 +33,7 @@ Public Module Interfaccia
                 filo.Start()
             End If
         End SyncLock
+        If guasto IsNot Nothing Then Throw New InvalidOperationException("The forms' thread is out of use", guasto)
         Dim errore As Exception = Nothing
         Using fatto As New ManualResetEventSlim()
             lavori.Add(Sub()
@@ -44,19 +47,27 @@ Public Module Interfaccia
                                fatto.Set()
                            End Try
                        End Sub)
-            If Not fatto.Wait(TimeSpan.FromMinutes(2)) Then Throw New TimeoutException()
+            Dim limite As Date = Now.AddMinutes(2)
+            Do Until fatto.Wait(100)
+                If guasto Is Nothing AndAlso Now > limite Then guasto = New TimeoutException("A test held the forms' thread over 2 minutes")
+                If guasto IsNot Nothing Then Throw New InvalidOperationException("The forms' thread is out of use", guasto)
+            Loop
         End Using
         If errore IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(errore).Throw()
     End Sub
 
     Private Sub Ciclo()
-        Application.SetUnhandledExceptionMode(UnhandledExceptionMode.ThrowException)
-        Dim orologio As New Windows.Forms.Timer With {.Interval = 100}
-        AddHandler orologio.Tick, AddressOf Tick
-        orologio.Start()
-        For Each lavoro In lavori.GetConsumingEnumerable()
-            lavoro()
-        Next
+        Try
+            Application.SetUnhandledExceptionMode(UnhandledExceptionMode.ThrowException)
+            Dim orologio As New Windows.Forms.Timer With {.Interval = 100}
+            AddHandler orologio.Tick, AddressOf Tick
+            orologio.Start()
+            For Each lavoro In lavori.GetConsumingEnumerable()
+                lavoro()
+            Next
+        Catch ex As Exception
+            guasto = ex
+        End Try
     End Sub
 
     ''' <summary>
