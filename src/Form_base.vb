@@ -692,7 +692,8 @@ dopo_chiusura:
         End If
         OpenFileDialog1.Filter = "all files (*.saf)|*.saf;"
 
-        OpenFileDialog1.ShowDialog()
+        ' A cancelled dialog keeps the last file, which is not loaded again.
+        If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
         path_file_name = OpenFileDialog1.FileName
         Variables.traccia_percorso = path_file_name
         ' The designer sets FileName to "OpenFileDialog1", so this value means no file has been
@@ -710,6 +711,8 @@ dopo_chiusura:
         x_point = InStr(path_file_name, ".SAF")
 
         readText = System.IO.File.ReadAllLines(path_file_name)
+        ' The key searches read up to line 1000, so a shorter file gets empty lines up to there.
+        If UBound(readText) < 1000 Then ReDim Preserve readText(1000)
 
         ' Either spelling of the extension enables parsing; otherwise the charts below are redrawn
         ' from the current Table.
@@ -882,19 +885,18 @@ dopo_chiusura:
                     Next
                 Next
 
-                ' The file columns are read in a fixed order: V from the first number, N from the
-                ' second, E from the third. The CHn_ID letters only decide which Table rows get
-                ' filled. V goes to row 2, N to row 1, E to row 0, and a row whose letter is
-                ' absent stays at zero from the ReDim.
+                ' Column n holds the component that CHn_ID names: id_x the first number, id_y the
+                ' second, id_z the third. V goes to row 2, N to row 1, E to row 0, and a row whose
+                ' letter is absent stays at zero from the ReDim.
                 If id_x = "V" Then Table(2, ind_riga - ind_file) = valori(0)
-                If id_x = "E" Then Table(0, ind_riga - ind_file) = valori(2)
-                If id_x = "N" Then Table(1, ind_riga - ind_file) = valori(1)
-                If id_y = "V" Then Table(2, ind_riga - ind_file) = valori(0)
-                If id_y = "E" Then Table(0, ind_riga - ind_file) = valori(2)
+                If id_x = "E" Then Table(0, ind_riga - ind_file) = valori(0)
+                If id_x = "N" Then Table(1, ind_riga - ind_file) = valori(0)
+                If id_y = "V" Then Table(2, ind_riga - ind_file) = valori(1)
+                If id_y = "E" Then Table(0, ind_riga - ind_file) = valori(1)
                 If id_y = "N" Then Table(1, ind_riga - ind_file) = valori(1)
-                If id_z = "V" Then Table(2, ind_riga - ind_file) = valori(0)
+                If id_z = "V" Then Table(2, ind_riga - ind_file) = valori(2)
                 If id_z = "E" Then Table(0, ind_riga - ind_file) = valori(2)
-                If id_z = "N" Then Table(1, ind_riga - ind_file) = valori(1)
+                If id_z = "N" Then Table(1, ind_riga - ind_file) = valori(2)
             Next
 
             ' Max_x/y/z hold sums and then means, not maxima. The mean is subtracted so each trace

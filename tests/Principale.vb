@@ -30,9 +30,14 @@ Public Class Principale
         Dim n As Integer = 600
         Dim file_saf As String = Sinusoidi(n)
         Dim righe As String() = File.ReadAllLines(file_saf).Skip(9).ToArray()
+        ' The same samples with the columns in the order N, E, V, as CH0_ID to CH2_ID then say.
+        Dim ruotato As String = NuovoFile(".saf")
+        Dim nomi As New Dictionary(Of String, String) From {{"CH0_ID = V", "CH0_ID = N"}, {"CH1_ID = N", "CH1_ID = E"}, {"CH2_ID = E", "CH2_ID = V"}}
+        File.WriteAllLines(ruotato, File.ReadAllLines(file_saf).Take(9).Select(Function(r) If(nomi.ContainsKey(r), nomi(r), r)).Concat(righe.Select(Function(r) String.Join(" ", r.Split(" "c)(1), r.Split(" "c)(2), r.Split(" "c)(0)))))
         Esegui(Sub()
                    Apri(file_saf)
                    Dim b = Forme.Form_base
+                   Dim tracce = Function() {b.Chart_time_z, b.Chart_time_y, b.Chart_time_x}.Select(Function(c) c.Series(0).Points.Select(Function(p) p.YValues(0)).ToArray()).ToArray()
                    ' Column V goes to the Z chart, N to Y, E to X.
                    For Each caso In {(b.Chart_time_z, 0, graph_ampl_z), (b.Chart_time_y, 1, graph_ampl_y), (b.Chart_time_x, 2, graph_ampl_x)}
                        Dim valori = righe.Select(Function(r) Double.Parse(r.Split(" "c)(caso.Item2), Globalization.CultureInfo.InvariantCulture)).ToArray()
@@ -46,6 +51,15 @@ Public Class Principale
                    Assert.Contains("Sampling Frequency  500 Hz", b.Label_dati_file.Text)
                    Assert.Contains("15/12/2026  10.30", b.Label_dati_file.Text)
                    Assert.StartsWith("Time 0.0 min", b.Label_dati_file.Text)
+                   Dim prima = tracce()
+                   Apri(ruotato)
+                   Assert.Equal(prima, tracce())
+                   ' A cancelled Open loads nothing again and leaves the spectrum window up.
+                   Clicca(b.SPETTRO)
+                   Rispondi("Cancel")
+                   b.ApriToolStripButton.PerformClick()
+                   Assert.True(Forme.Form_Spettro.Visible)
+                   Forme.Form_Spettro.Hide()
                End Sub)
     End Sub
 
@@ -63,12 +77,15 @@ Public Class Principale
 
     <Fact>
     Public Sub Open_refuses_a_file_that_lacks_a_key()
+        ' Past line 1000, and in a file shorter than that.
         For Each chiave In {"SAMP_FREQ", "NDAT", "START_TIME", "SENSOR_TYPE", "CH0_ID", "CH1_ID", "CH2_ID", "####"}
-            Dim file_saf As String = ScriviSaf(1100, Function(i) {1, 2, 3}, chiave)
-            Esegui(Sub()
-                       Apri(file_saf)
-                       Assert.Equal({If(chiave = "####", "Data not found", chiave & " not found")}, Messaggi)
-                   End Sub)
+            For Each n In {1100, 10}
+                Dim file_saf As String = ScriviSaf(n, Function(i) {1, 2, 3}, chiave)
+                Esegui(Sub()
+                           Apri(file_saf)
+                           Assert.Equal({If(chiave = "####", "Data not found", chiave & " not found")}, Messaggi)
+                       End Sub)
+            Next
         Next
     End Sub
 
