@@ -199,7 +199,8 @@ Public Class Form_base
 
         SaveFileDialog.Title = "Save in ipg format"
         SaveFileDialog.RestoreDirectory = True
-        SaveFileDialog.ShowDialog()
+        ' A cancelled dialog keeps the last name, so its result decides.
+        If SaveFileDialog.ShowDialog() <> DialogResult.OK Then Exit Sub
         data = SaveFileDialog.FileName
         ' An empty name means nothing was chosen, and no file is written.
         If data = "" Then Exit Sub

@@ -637,6 +637,8 @@ ad: Fs = 500 : NO_DC = False
         Form_base.SaveFileDialog.Filter = "saf file|*.saf"
         Form_base.SaveFileDialog.Title = "Save a saf File"
 
+        ' A cancel keeps the dialog's last name (a JPEG or the last recording), so it starts empty.
+        Form_base.SaveFileDialog.FileName = ""
         Form_base.SaveFileDialog.ShowDialog()
 
         If Not Form_base.SaveFileDialog.FileName = "" Then 'controllo che sia stato selezionato un nome del file

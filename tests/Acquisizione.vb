@@ -97,6 +97,11 @@ Public Class Acquisizione
                        Dim c As Integer() = conteggi(k Mod 40)
                        Assert.Equal({c(2), c(1), c(0)}, dati(k).Split({" "c}, StringSplitOptions.RemoveEmptyEntries).Select(Function(v) CInt(v)))
                    Next
+                   ' A second recording whose save is cancelled does not write over the first file.
+                   File.Delete(saf)
+                   Rispondi("Yes", "Cancel")
+                   Clicca(b.Button_Start_ACQ)
+                   Assert.False(File.Exists(saf))
                End Sub)
     End Sub
 End Class

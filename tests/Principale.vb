@@ -101,6 +101,11 @@ Public Class Principale
                        Assert.Equal(Drawing.Imaging.ImageFormat.Jpeg.Guid, immagine.RawFormat.Guid)
                        Assert.Equal(Forme.Form_base.Chart_time_z.Size, immagine.Size)
                    End Using
+                   ' Save again, cancelled: the last file is not written over.
+                   File.Delete(jpg)
+                   Rispondi("Cancel")
+                   Forme.Form_base.SalvaToolStripButton.PerformClick()
+                   Assert.False(File.Exists(jpg))
                End Sub)
     End Sub
 
