@@ -1080,7 +1080,7 @@ dopo_chiusura:
 
                 ' Int floors, so any tail shorter than one segment is dropped; a negative length,
                 ' from overlapping windows, gives no segments.
-                n_subarr_per_settore = Int(lung_pezzo / larghezza_settori_spettro)
+                n_subarr_per_settore = Math.Max(0, Int(lung_pezzo / larghezza_settori_spettro))
 
                 For j = 0 To n_subarr_per_settore - 1
 

@@ -69,6 +69,17 @@ Public Class Hvsr
                    Selezione()
                    Clicca(Forme.Form_base.Button_Fine_sel_settori)
                    Assert.Equal(3, N_sub_pezzi)
+                   ' Overlapping windows, 1000-20000 and 5000-30000: the piece between them is
+                   ' negative and gives no segment; the 19152 samples after them give one.
+                   DiNuovo()
+                   Rispondi("OK", "OK")
+                   iniz_area(0) = 1000 : fine_area(0) = 20000
+                   Clicca(Forme.Form_base.Button_ok_sel_settore)
+                   iniz_area(1) = 5000 : fine_area(1) = 30000
+                   Clicca(Forme.Form_base.Button_ok_sel_settore)
+                   Clicca(Forme.Form_base.Button_Fine_sel_settori)
+                   Assert.Equal(1, N_sub_pezzi)
+                   Assert.Equal(Table_f(0, 30000), settori_per_spettro_x(0, 0))
                    Forme.Form_Spettro.Hide()
                End Sub)
     End Sub
