@@ -51,8 +51,11 @@ Public Class Form_COM
 
         Catch ex As System.IO.IOException
             MsgBox("Port Number not correct")
+        Catch ex As UnauthorizedAccessException
+            ' A port that another program holds open.
+            MsgBox("Port Number not correct")
         End Try
-        ' The IOException from Open does not exit, so IsOpen decides success. Disabling the list
+        ' Neither exception from Open exits, so IsOpen decides success. Disabling the list
         ' stops a second pick from reopening the port.
         If Form_base.SerialPort1.IsOpen = True Then
             Me.ListBox1.Enabled = False
