@@ -78,6 +78,8 @@ Public Class Form_acq_scorr
             yprecz = asse_z(index)
             x1 = x1 + delta_x
         Next
+        ' The Graphics, font and brush hold GDI handles until they are disposed.
+        graph.Dispose() : new_font.Dispose() : sbrush.Dispose()
 
     End Sub
 
@@ -93,10 +95,11 @@ Public Class Form_acq_scorr
         x1 = 0
 
         For index = 0 To N_samples
-            e.Graphics.DrawLine(myPen2, x1, gain_scorr_x * yprecz + offsetz, x1 + delta_x, gain_scorr_x * asse_x(index) + offsetz)
-            yprecz = asse_x(index)
+            e.Graphics.DrawLine(myPen2, x1, gain_scorr_x * yprecx + offsetz, x1 + delta_x, gain_scorr_x * asse_x(index) + offsetz)
+            yprecx = asse_x(index)
             x1 = x1 + delta_x
         Next
+        graph.Dispose() : new_font.Dispose() : sbrush.Dispose()
 
     End Sub
 
@@ -111,10 +114,11 @@ Public Class Form_acq_scorr
         x1 = 0
 
         For index = 0 To N_samples
-            e.Graphics.DrawLine(myPen3, x1, gain_scorr_y * yprecz + offsetz, x1 + delta_x, gain_scorr_y * asse_y(index) + offsetz)
-            yprecz = asse_y(index)
+            e.Graphics.DrawLine(myPen3, x1, gain_scorr_y * yprecy + offsetz, x1 + delta_x, gain_scorr_y * asse_y(index) + offsetz)
+            yprecy = asse_y(index)
             x1 = x1 + delta_x
         Next
+        graph.Dispose() : new_font.Dispose() : sbrush.Dispose()
 
     End Sub
 

@@ -148,7 +148,7 @@ Module Varie
     ''' for 100 ms on every call.
     ''' </summary>
     Sub update_progr_bar(ByVal i As Integer)
-        Form_base.ProgressBar1.Value = 10
+        Form_base.ProgressBar1.Value = i
 
 
         Application.DoEvents()
@@ -922,6 +922,7 @@ ad: Fs = 500 : NO_DC = False
         'n tiene conto di N-samples.
         Dim n, traccia1 As Long
 
+        traccia1 = traccia
         For n = 1 To N_samples
             a(traccia1, n) = 2 * a(traccia1, n)
         Next n
