@@ -199,8 +199,9 @@ Public Class Form_base
 
         SaveFileDialog.Title = "Save in ipg format"
         SaveFileDialog.RestoreDirectory = True
-        ' A cancelled dialog keeps the last name, so its result decides.
-        If SaveFileDialog.ShowDialog() <> DialogResult.OK Then Exit Sub
+        ' A cancel keeps the dialog's last name, so it starts empty, as in salva_file.
+        SaveFileDialog.FileName = ""
+        SaveFileDialog.ShowDialog()
         data = SaveFileDialog.FileName
         ' An empty name means nothing was chosen, and no file is written.
         If data = "" Then Exit Sub
