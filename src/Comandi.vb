@@ -58,9 +58,7 @@ Module Comandi
     Public Function ricN(ByVal fine As Boolean, ByVal NO_DC As Boolean) As Integer
         Dim send() As Byte = New Byte(63) {}
         Dim i As Long
-        Dim ua, ub, uc As Long
         Dim numbytes As Integer
-        Dim Caratt As String
         REM configura la seriale per aspettare x byte prima di emettere l'evento
 
         numbytes = 3 * buffer_ricezione_continua / 2
@@ -78,7 +76,6 @@ Module Comandi
         Dim i_loop As Long
         Dim time_loop As Single
         Dim byte1, byte2, byte3 As Integer
-        Dim pippo As Single
 
         time_loop = 1000
         Form_base.timer_ric.Enabled = True
@@ -110,7 +107,6 @@ Module Comandi
         REM READ_BYTES_RECEIVED
         i = Form_base.SerialPort1.Read(data_rx, 0, numbytes)
 
-        pippo = 0
 
 
 

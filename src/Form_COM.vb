@@ -1,7 +1,6 @@
 Public Class Form_COM
 
     Private Sub Form2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim PortNum(16) As String
         For Each sp As String In My.Computer.Ports.SerialPortNames
             Me.ListBox1.Items.Add(sp)
         Next
@@ -19,7 +18,6 @@ Public Class Form_COM
     End Sub
 
     Public Sub ListBox1_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles ListBox1.SelectedIndexChanged
-        Dim send() As Byte = New Byte(10) {}
         Dim PortName As String
 
         REM Devi dare il numero della porta serial da utilizzare per connettersi al PC

@@ -9,8 +9,6 @@ Imports System.Object
 Public Class Form_Spettro
 
     Private Sub Form_Spettro_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim I As Integer
-        Dim responso As MsgBoxResult
 
         opacita = 50
         ' Default HVSR upper frequency is a quarter of the sampling rate, e.g. Fs = 200 gives 50
@@ -107,9 +105,8 @@ Public Class Form_Spettro
     ''' builds Series 0..32, so at most 32 spectra fit.
     ''' </summary>
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button_evaluate.Click
-        Dim filtro_annullo, filtro_annullo_ausiliario, diff, tutto_zero, seconda_metà As Boolean
         Dim potenza As Long
-        Dim Plus, res, responso As MsgBoxResult
+        Dim Plus As MsgBoxResult
 
 
         Chart_tempo_piccolo.Visible = True
@@ -374,7 +371,7 @@ Public Class Form_Spettro
     ''' </summary>
     Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button_old.Click
         Dim Plus As MsgBoxResult
-        Dim cont, potenza As Integer
+        Dim potenza As Integer
 
 
         If N_samples > 16384 Then N_samples = 16384
@@ -579,9 +576,6 @@ Public Class Form_Spettro
         form_HVSR.Hide()
         Form_SESAME_Cond.Close()
 
-        Dim I, potenza As Integer
-        Dim ris1, coeff, moltiplicazione As Single
-        Dim N_punti_campionati, responso As MsgBoxResult
 
         Button_HVSR.Enabled = False
         N_spettro = 0
@@ -598,7 +592,6 @@ Public Class Form_Spettro
 
     Private Sub Button2_Click_2(sender As Object, e As EventArgs)
         Dim pot As Integer
-        Dim ridim_N As MsgBoxResult
         Dim HVm(), HV() As Double
         Dim Re(), Im() As Single
         For pot = 0 To 20
@@ -630,7 +623,6 @@ Public Class Form_Spettro
     End Sub
 
     Private Sub Chart_z_MouseDown(sender As Object, e As MouseEventArgs)
-        Dim risultato As Single
     End Sub
 
     Private Sub Button_HVSR_MouseHover(sender As Object, e As EventArgs) Handles Button_HVSR.MouseHover

@@ -62,7 +62,6 @@ Public Class Form_acq_scorr
 
     Private Sub PictureBox_z_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox_z.Paint
 
-        Dim graph As Graphics = Me.PictureBox_z.CreateGraphics()
         Dim new_font As New Font("Arial", 10)
         Dim sbrush As New SolidBrush(Color.LightGray)
         Dim index As Long
@@ -78,14 +77,13 @@ Public Class Form_acq_scorr
             yprecz = asse_z(index)
             x1 = x1 + delta_x
         Next
-        ' The Graphics, font and brush hold GDI handles until they are disposed.
-        graph.Dispose() : new_font.Dispose() : sbrush.Dispose()
+        ' The font and brush hold GDI handles until they are disposed.
+        new_font.Dispose() : sbrush.Dispose()
 
     End Sub
 
     Private Sub PictureBox_x_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox_x.Paint
         'devo impostare i punti da rappresentare
-        Dim graph As Graphics = Me.PictureBox_x.CreateGraphics()
         Dim new_font As New Font("Arial", 10)
         Dim sbrush As New SolidBrush(Color.LightGray)
         Dim index As Long
@@ -99,12 +97,11 @@ Public Class Form_acq_scorr
             yprecx = asse_x(index)
             x1 = x1 + delta_x
         Next
-        graph.Dispose() : new_font.Dispose() : sbrush.Dispose()
+        new_font.Dispose() : sbrush.Dispose()
 
     End Sub
 
     Private Sub PictureBox_y_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox_y.Paint
-        Dim graph As Graphics = Me.PictureBox_y.CreateGraphics()
         Dim new_font As New Font("Arial", 10)
         Dim sbrush As New SolidBrush(Color.LightGray)
         Dim index As Long
@@ -118,7 +115,7 @@ Public Class Form_acq_scorr
             yprecy = asse_y(index)
             x1 = x1 + delta_x
         Next
-        graph.Dispose() : new_font.Dispose() : sbrush.Dispose()
+        new_font.Dispose() : sbrush.Dispose()
 
     End Sub
 

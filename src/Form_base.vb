@@ -16,7 +16,7 @@ Public Class Form_base
 
     Public Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Dim N, i As Integer
+        Dim i As Integer
         Dim traccia_percorso As String
         Dim res_num As Single
         Dim accapo As MsgBoxResult
@@ -218,8 +218,6 @@ Public Class Form_base
 
 
     Private Sub PictureBox7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RUN.Click
-        Dim value As Single
-        Dim buf(32) As Byte
 
         RUN.BorderStyle = BorderStyle.Fixed3D
         Label_dati_file.Visible = False
@@ -236,7 +234,6 @@ Public Class Form_base
         Chart_time_y.ChartAreas(0).AxisX.Minimum = 0
 
 
-        value = 1000 * (durata_running * buffer_ricezione_continua / 6 / Fs + 1)
         ProgressBar1.Value = 0
         Call acq_setup(Fs)
 
@@ -435,7 +432,6 @@ salta:
     ''' preview, then offers to save. It runs until all blocks are read or ALT is set.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Start_ACQ.Click
-        Dim acq_stopwatch As New System.Diagnostics.Stopwatch()
         Dim ind_camp, i As Integer
         Dim N_buffer As Integer
         Dim N_camp_all As Integer
@@ -496,7 +492,6 @@ salta:
         Do Until Time_expired = True
             Application.DoEvents()
         Loop
-        acq_stopwatch.Start()
 
         For N_camp_all = 0 To N_buffer
             rx_value = ricN(Variables.ALT, Variables.Timeout)
@@ -542,7 +537,6 @@ salta:
             Form_acq_scorr.PictureBox_x.Invalidate()
             Form_acq_scorr.PictureBox_y.Invalidate()
 fine_ciclo:
-            acq_stopwatch.Stop()
             ' ALT_Click has already closed Form_acq_scorr, so the jump skips the Close below.
             If Variables.ALT = True Then GoTo dopo_chiusura
 
@@ -679,7 +673,7 @@ dopo_chiusura:
     End Sub
 
     Private Sub ApriToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ApriToolStripButton.Click
-        Dim traccia_percorso, path_file_name, right3, id_x, id_y, id_z As String
+        Dim traccia_percorso, path_file_name, id_x, id_y, id_z As String
         Dim ora_temp As String
         Dim Max_x, Max_y, Max_z As Single
         Dim a1 As Integer
@@ -708,7 +702,6 @@ dopo_chiusura:
         Dim data1, data2 As String
         Dim oInfoFile As System.IO.FileInfo = My.Computer.FileSystem.GetFileInfo(path_file_name)
         Dim sfin As String = oInfoFile.Name
-        right3 = Strings.Right(path_file_name, 6)
         a1 = InStr(path_file_name, ".saf")
         x_point = InStr(path_file_name, ".SAF")
 

@@ -45,9 +45,8 @@ Module Varie
     ''' blocks of 3000 give 5000 samples.
     ''' </summary>
     Public Sub mostra_cond()
-        Dim k, status, ua As Integer
+        Dim k, status As Integer
         Dim uc, j, ub As Double
-        Dim tempo As Single
         ' ReDim discards any earlier record.
         ReDim Table(3, durata_running * buffer_ricezione_continua / 6)
         mediax = 0
@@ -163,8 +162,6 @@ Module Varie
     ''' </summary>
     Sub leggi_init()
         Dim path As String
-        Dim line As String
-        Dim k, ua As Integer
 
         Dim appinfo As Microsoft.VisualBasic.ApplicationServices.AssemblyInfo = My.Application.Info
         path = appinfo.DirectoryPath & "\init.txt"
@@ -208,7 +205,7 @@ ad: Fs = 500 : NO_DC = False
         ' Starting min and max at 0 keeps 0 inside the range. Sample 0 is not scanned.
         Dim max_amp As Single = 0
         Dim min_amp As Single = 0
-        Dim uc, gain_auto_x As Single
+        Dim gain_auto_x As Single
         For i = 1 To N_samples - 1
             If a(0, i) > max_amp Then max_amp = a(0, i)
             If a(0, i) < min_amp Then min_amp = a(0, i)
@@ -241,7 +238,7 @@ ad: Fs = 500 : NO_DC = False
         Dim i As Integer
         Dim max_amp As Single = 0
         Dim min_amp As Single = 0
-        Dim uc, gain_auto_y As Single
+        Dim gain_auto_y As Single
         For i = 1 To N_samples - 1
             If a(1, i) > max_amp Then max_amp = a(1, i)
             If a(1, i) < min_amp Then min_amp = a(1, i)
@@ -272,7 +269,7 @@ ad: Fs = 500 : NO_DC = False
         Dim i As Integer
         Dim max_amp As Single = 0
         Dim min_amp As Single = 0
-        Dim uc, gain_auto_z As Single
+        Dim gain_auto_z As Single
         For i = 1 To N_samples - 1
             If a(2, i) > max_amp Then max_amp = a(2, i)
             If a(2, i) < min_amp Then min_amp = a(2, i)
@@ -406,7 +403,7 @@ ad: Fs = 500 : NO_DC = False
 
         Dim k As Long
         Dim NumberOfBits As Long
-        Dim i, j, ubi, K1, K2, l1, l2 As Long
+        Dim i, j, ubi, K1, K2, l1 As Long
         Dim X, Y As Single
         Dim tx, tz, u As Single
         Dim angle As Double
@@ -492,7 +489,7 @@ ad: Fs = 500 : NO_DC = False
     ''' </summary>
     Function Tofloat(ByVal dato1 As Long, ByVal dato2 As Long, ByVal dato3 As Long, ByVal dato4 As Long) As Single
 
-        Dim s, m, b, esponente As Integer
+        Dim s, esponente As Integer
         Dim manr As Single
 
         s = dato1 And &H80
@@ -620,14 +617,13 @@ ad: Fs = 500 : NO_DC = False
     ''' </summary>
     Sub salva_file()
         Dim file_num As Integer
-        Dim q As ProcessStartInfo = New ProcessStartInfo()
         Form_base.Label_msg.Visible = True
         Form_base.Label_msg.Text = "WAIT..."
         ' These locals hide the module-level ore and minuti, so START_TIME comes from
         ' DateTimePicker1 only.
         Dim anno, mese, giorno, ore, minuti As Integer
         Dim nome_file As String
-        Dim ui, ua As Long
+        Dim ua As Long
         anno = Form_base.DateTimePicker1.Value.Year
         mese = Form_base.DateTimePicker1.Value.Month
         giorno = Form_base.DateTimePicker1.Value.Day
@@ -709,7 +705,7 @@ ad: Fs = 500 : NO_DC = False
 
         Dim y(3, N_samples) As Single
         Dim ia As Long
-        Dim ib, ic As Long
+        Dim ib As Long
         Dim t1, t2 As Double
 
         ib = traccia
@@ -790,7 +786,6 @@ ad: Fs = 500 : NO_DC = False
     ''' </summary>
     Function filter(ByVal N_samples As Long, ByVal x() As Single) As Single()
 
-        Dim ia As Long
         Dim t1, t2 As Single
         ' The output lives in Variables.y. A later call ReDims it to a new array, so a result
         ' already returned to a caller is not overwritten.
@@ -935,7 +930,7 @@ ad: Fs = 500 : NO_DC = False
         Dim y() As Single
         Dim Sin(1000) As Double
         ReDim y(N_samples)
-        Dim Sm, Sin_step As Single
+        Dim Sm As Single
         Dim lunghezza_filtro As Long
 
         Sm = 1
@@ -979,7 +974,7 @@ ad: Fs = 500 : NO_DC = False
         ' weights, so no window may be wider than N_samples.
         Dim Sin(N_samples) As Double
         ReDim y_f(N_samples)
-        Dim Sm, Sin_step, lunghezza_filtro_1, fattore_lung_filtro_1 As Single
+        Dim Sm, lunghezza_filtro_1, fattore_lung_filtro_1 As Single
         Dim lunghezza_filtro, lunghezza_filtro_int, riferimento_lunghezza_filtro As Integer
 
         Sm = 1
@@ -1082,7 +1077,7 @@ ad: Fs = 500 : NO_DC = False
     ''' </summary>
     Sub setta_grafico_tempo()
 
-        Dim gain_temp, k, ua As Integer
+        Dim k As Integer
         gain = 0
 
 
@@ -1144,7 +1139,7 @@ ad: Fs = 500 : NO_DC = False
     ''' Series 0 is the mean curve, followed by one series per window, each in a random colour.
     ''' </summary>
     Sub setta_grafici_HVSR()
-        Dim gain_temp, ub, k As Integer
+        Dim k As Integer
         Dim ua As Long
 
 
@@ -1265,9 +1260,8 @@ ad: Fs = 500 : NO_DC = False
     ''' </summary>
     Sub evaluate_HVSR()
 
-        Dim ua, res As MsgBoxResult
-        Dim HVm_t(), ux() As Single
-        Dim k, k1, ubi, tot_HP, tot_HM, tot_VP, tot_VM As Long
+        Dim ua As MsgBoxResult
+        Dim k, k1 As Long
 
         ' When N_samples is 0, jumps to the label that hides the progress controls and re-enables
         ' the buttons.
@@ -1570,8 +1564,8 @@ fine:
     ''' and returns the flags in elements 0 to 2.
     ''' </summary>
     Function SESAME_Criteria() As Boolean()
-        Dim Sesame_factor(4) As Boolean, cond_3_st_dev As Boolean
-        Dim nc, Lc, st_dev_limite As Integer
+        Dim Sesame_factor(4) As Boolean
+        Dim nc As Integer
         Dim st_dev_passo As Single
         Dim f_min, f_max As Integer
 
@@ -1634,9 +1628,8 @@ fine:
     ''' the starting bin before the call.
     ''' </summary>
     Function trova_picco(ByVal x() As Single, ByVal N As Long) As Single()
-        Dim d, e, d2, e2, f As Single
+        Dim d, e, f As Single
 
-        Dim x_pass() As Single
         Dim k As Integer
         Dim piccol(6) As Single
         ' The extra der_limit elements let the look-ahead past N-1 read zeros. x needs at least
@@ -1771,11 +1764,9 @@ fine:
     ''' in Table row order 0, 1, 2, unlike the V, N, E order of salva_file.
     ''' </summary>
     Sub salva_saf()
-        Dim k, k1, k2 As Long
-        Dim numblock_canale, k3 As Integer
+        Dim k As Long
 
         Dim file_num As Integer
-        Dim q As ProcessStartInfo = New ProcessStartInfo()
         Form_SAF_conv.SaveFileDialog1.Filter = "saf file|*.saf"
         Form_SAF_conv.SaveFileDialog1.Title = "Save a saf File"
 
