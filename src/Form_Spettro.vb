@@ -86,11 +86,11 @@ Public Class Form_Spettro
         ' step of 7 and 9363 points. The radio handlers reuse this step, so they depend on Load
         ' having run.
         incr_graph_temp = Int(N_samples / 10000) + 1
-        For infe = 0 To (N_samples - 1) Step incr_graph_temp
+        For i = 0 To (N_samples - 1) Step incr_graph_temp
 
-            Chart_tempo_piccolo.Series(0).Points.AddXY(infe, Table(0, infe) * graph_ampl_x)
+            Chart_tempo_piccolo.Series(0).Points.AddXY(i, Table(0, i) * graph_ampl_x)
 
-        Next infe
+        Next i
 
 
         setta_grafici_HVSR()
@@ -106,7 +106,7 @@ Public Class Form_Spettro
     ''' </summary>
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button_evaluate.Click
         Dim potenza As Long
-        Dim Plus As MsgBoxResult
+        Dim responso As MsgBoxResult
 
 
         Chart_tempo_piccolo.Visible = True
@@ -135,7 +135,7 @@ Public Class Form_Spettro
 
         ' Either answer exits. N_spettro keeps growing past 32 until CLEAN resets it to 0.
         If N_spettro > 32 Then
-            Plus = MsgBox("Clear Chart to Proceed", MsgBoxStyle.YesNo)
+            responso = MsgBox("Clear Chart to Proceed", MsgBoxStyle.YesNo)
 
             Exit Sub
 
@@ -170,7 +170,7 @@ Public Class Form_Spettro
         ' found no bound, which happens at 1048576 samples or more.
         If N_samples > 524288 Then
             N_samples = 524288
-            Plus = MsgBox("Signal too long, SDpectrum reduced to first 524288 samples", MsgBoxStyle.OkOnly)
+            responso = MsgBox("Signal too long, SDpectrum reduced to first 524288 samples", MsgBoxStyle.OkOnly)
         End If
         Chart_centrale.ChartAreas(0).AxisX.Maximum = Fs / 2
         ' VB ReDim takes the upper bound, so each array holds N_samples + 1 elements.
@@ -318,11 +318,11 @@ Public Class Form_Spettro
 
             gain = 0
             auto_gain_x(N_samples, Table)
-            For infe = 0 To (N_samples - 1) Step incr_graph_temp
+            For i = 0 To (N_samples - 1) Step incr_graph_temp
 
-                Chart_tempo_piccolo.Series(0).Points.AddXY(infe, Table(1, infe) * graph_ampl_x)
+                Chart_tempo_piccolo.Series(0).Points.AddXY(i, Table(1, i) * graph_ampl_x)
 
-            Next infe
+            Next i
 
         End If
     End Sub
@@ -335,11 +335,11 @@ Public Class Form_Spettro
 
             gain = 0
             auto_gain_x(N_samples, Table)
-            For infe = 0 To (N_samples - 1) Step incr_graph_temp
+            For i = 0 To (N_samples - 1) Step incr_graph_temp
 
-                Chart_tempo_piccolo.Series(0).Points.AddXY(infe, Table(2, infe) * graph_ampl_x)
+                Chart_tempo_piccolo.Series(0).Points.AddXY(i, Table(2, i) * graph_ampl_x)
 
-            Next infe
+            Next i
 
         End If
 
@@ -356,11 +356,11 @@ Public Class Form_Spettro
 
             gain = 0
             graph_ampl_x = auto_gain_x(N_samples, Table)
-            For infe = 0 To (N_samples - 1) Step incr_graph_temp
+            For i = 0 To (N_samples - 1) Step incr_graph_temp
 
-                Chart_tempo_piccolo.Series(0).Points.AddXY(infe, Table(0, infe) * graph_ampl_x)
+                Chart_tempo_piccolo.Series(0).Points.AddXY(i, Table(0, i) * graph_ampl_x)
 
-            Next infe
+            Next i
 
         End If
     End Sub
@@ -370,7 +370,7 @@ Public Class Form_Spettro
     ''' bins 1..N_samples/2 inclusive.
     ''' </summary>
     Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button_old.Click
-        Dim Plus As MsgBoxResult
+        Dim responso As MsgBoxResult
         Dim potenza As Integer
 
 
@@ -381,7 +381,7 @@ Public Class Form_Spettro
         N_spettro = N_spettro + 1
 
         If N_spettro > 32 Then
-            Plus = MsgBox("Clear Chart to Proceed", MsgBoxStyle.YesNo)
+            responso = MsgBox("Clear Chart to Proceed", MsgBoxStyle.YesNo)
 
             Exit Sub
 

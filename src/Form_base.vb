@@ -19,7 +19,7 @@ Public Class Form_base
         Dim i As Integer
         Dim traccia_percorso As String
         Dim res_num As Single
-        Dim accapo As MsgBoxResult
+        Dim responso As MsgBoxResult
         AddHandler SerialPort1.DataReceived, AddressOf SerialPort1_DataReceived
         traccia_percorso = System.AppDomain.CurrentDomain.BaseDirectory
 
@@ -37,7 +37,7 @@ Public Class Form_base
         ' shows.
         res_num = Val(res_num)
         If res_num = 0 Then
-            accapo = MsgBox("Go to International Options and change decimal separator from , to .", MsgBoxStyle.Exclamation)
+            responso = MsgBox("Go to International Options and change decimal separator from , to .", MsgBoxStyle.Exclamation)
         End If
 
         ' 240 / 6 gives the 40-sample block used by the acquisition code.
@@ -192,7 +192,7 @@ Public Class Form_base
 
 
     Private Sub SalvaToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SalvaToolStripButton.Click
-        Dim data, traccia_percorso As String
+        Dim nome_file, traccia_percorso As String
         traccia_percorso = System.AppDomain.CurrentDomain.BaseDirectory
         SaveFileDialog.InitialDirectory = traccia_percorso & "data"
         SaveFileDialog.Filter = "all files *.jpg|*.jpg"
@@ -202,12 +202,12 @@ Public Class Form_base
         ' A cancel keeps the dialog's last name, so it starts empty, as in salva_file.
         SaveFileDialog.FileName = ""
         SaveFileDialog.ShowDialog()
-        data = SaveFileDialog.FileName
+        nome_file = SaveFileDialog.FileName
         ' An empty name means nothing was chosen, and no file is written.
-        If data = "" Then Exit Sub
+        If nome_file = "" Then Exit Sub
 
         ' Only the Z chart is saved.
-        Chart_time_z.SaveImage(data, DataVisualization.Charting.ChartImageFormat.Jpeg)
+        Chart_time_z.SaveImage(nome_file, DataVisualization.Charting.ChartImageFormat.Jpeg)
     End Sub
 
     Private Sub ToolStripButton2_Click_2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RS485_ToolStrip.Click
@@ -675,10 +675,10 @@ dopo_chiusura:
     Private Sub ApriToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ApriToolStripButton.Click
         Dim traccia_percorso, path_file_name, id_x, id_y, id_z As String
         Dim ora_temp As String
-        Dim Max_x, Max_y, Max_z As Single
+        Dim media_x, media_y, media_z As Single
         Dim a1 As Integer
         Dim x_point, y_point, ind_file As Integer
-        Dim Sector_IDs(3) As String
+        Dim parti_id(3) As String
         traccia_percorso = System.AppDomain.CurrentDomain.BaseDirectory
         If Variables.traccia_percorso = "" Then
             OpenFileDialog1.InitialDirectory = traccia_percorso
@@ -696,7 +696,7 @@ dopo_chiusura:
         ' picked.
         If path_file_name = "OpenFileDialog1" Then Exit Sub
         Dim readText() As String
-        Dim Validator As MsgBoxResult
+        Dim responso As MsgBoxResult
 
         Dim parola1, parola2, parola3 As String
         Dim data1, data2 As String
@@ -725,7 +725,7 @@ dopo_chiusura:
                 parola1 = Mid(readText(ind_file), 1, 9)
                 ind_file = ind_file + 1
                 If ind_file > 1000 Then
-                    Validator = MsgBox("SAMP_FREQ not found", MsgBoxStyle.OkOnly)
+                    responso = MsgBox("SAMP_FREQ not found", MsgBoxStyle.OkOnly)
                     Exit Sub
                 End If
             Loop
@@ -740,7 +740,7 @@ dopo_chiusura:
                 parola1 = Mid(readText(ind_file), 1, 4)
                 ind_file = ind_file + 1
                 If ind_file > 1000 Then
-                    Validator = MsgBox("NDAT not found", MsgBoxStyle.OkOnly)
+                    responso = MsgBox("NDAT not found", MsgBoxStyle.OkOnly)
                     Exit Sub
                 End If
             Loop
@@ -757,7 +757,7 @@ dopo_chiusura:
 
                 ind_file = ind_file + 1
                 If ind_file > 1000 Then
-                    Validator = MsgBox("START_TIME not found", MsgBoxStyle.OkOnly)
+                    responso = MsgBox("START_TIME not found", MsgBoxStyle.OkOnly)
                     Exit Sub
                 End If
             Loop
@@ -795,7 +795,7 @@ dopo_chiusura:
                 parola1 = Mid(readText(ind_file), 1, 11)
                 ind_file = ind_file + 1
                 If ind_file > 1000 Then
-                    Validator = MsgBox("SENSOR_TYPE not found", MsgBoxStyle.OkOnly)
+                    responso = MsgBox("SENSOR_TYPE not found", MsgBoxStyle.OkOnly)
                     Exit Sub
                 End If
             Loop
@@ -811,30 +811,30 @@ dopo_chiusura:
                 parola1 = Mid(readText(ind_file), 1, 6)
                 ind_file = ind_file + 1
                 If ind_file > 1000 Then
-                    Validator = MsgBox("CH0_ID not found", MsgBoxStyle.OkOnly)
+                    responso = MsgBox("CH0_ID not found", MsgBoxStyle.OkOnly)
                     Exit Sub
                 End If
             Loop
 
             ' The ID is the last two characters with spaces removed, so it must be a single letter
-            ' at the line end. A line ending in two spaces leaves no token, and Sector_IDs(0)
+            ' at the line end. A line ending in two spaces leaves no token, and parti_id(0)
             ' throws.
             id_x = Strings.Right(readText(ind_file - 1), 2)
-            Sector_IDs = id_x.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
-            id_x = Sector_IDs(0)
+            parti_id = id_x.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
+            id_x = parti_id(0)
             parola1 = 0
             ind_file = 0
             Do Until parola1 = "CH1_ID"
                 parola1 = Mid(readText(ind_file), 1, 6)
                 ind_file = ind_file + 1
                 If ind_file > 1000 Then
-                    Validator = MsgBox("CH1_ID not found", MsgBoxStyle.OkOnly)
+                    responso = MsgBox("CH1_ID not found", MsgBoxStyle.OkOnly)
                     Exit Sub
                 End If
             Loop
             id_y = Strings.Right(readText(ind_file - 1), 2)
-            Sector_IDs = id_y.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
-            id_y = Sector_IDs(0)
+            parti_id = id_y.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
+            id_y = parti_id(0)
 
             parola1 = 0
             ind_file = 0
@@ -842,13 +842,13 @@ dopo_chiusura:
                 parola1 = Mid(readText(ind_file), 1, 6)
                 ind_file = ind_file + 1
                 If ind_file > 1000 Then
-                    Validator = MsgBox("CH2_ID not found", MsgBoxStyle.OkOnly)
+                    responso = MsgBox("CH2_ID not found", MsgBoxStyle.OkOnly)
                     Exit Sub
                 End If
             Loop
             id_z = Strings.Right(readText(ind_file - 1), 2)
-            Sector_IDs = id_z.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
-            id_z = Sector_IDs(0)
+            parti_id = id_z.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
+            id_z = parti_id(0)
             '-------------------------------------------------------------------------------------
             parola1 = 0
             ind_file = 0
@@ -856,7 +856,7 @@ dopo_chiusura:
                 parola1 = readText(ind_file)
                 ind_file = ind_file + 1
                 If ind_file > 1000 Then
-                    Validator = MsgBox("Data not found", MsgBoxStyle.OkOnly)
+                    responso = MsgBox("Data not found", MsgBoxStyle.OkOnly)
                     Exit Sub
                 End If
             Loop
@@ -894,20 +894,20 @@ dopo_chiusura:
                 If id_z = "N" Then Table(1, ind_riga - ind_file) = valori(2)
             Next
 
-            ' Max_x/y/z hold sums and then means, not maxima. The mean is subtracted so each trace
+            ' media_x/y/z hold sums and then means. The mean is subtracted so each trace
             ' is centred on zero before plotting and integration.
             For ind_file = 0 To N_samples - 1
-                Max_x = Max_x + Table(0, ind_file)
-                Max_y = Max_y + Table(1, ind_file)
-                Max_z = Max_z + Table(2, ind_file)
+                media_x = media_x + Table(0, ind_file)
+                media_y = media_y + Table(1, ind_file)
+                media_z = media_z + Table(2, ind_file)
             Next
-            Max_x = Max_x / N_samples
-            Max_y = Max_y / N_samples
-            Max_z = Max_z / N_samples
+            media_x = media_x / N_samples
+            media_y = media_y / N_samples
+            media_z = media_z / N_samples
             For ind_file = 0 To N_samples - 1
-                Table(0, ind_file) = Table(0, ind_file) - Max_x
-                Table(1, ind_file) = Table(1, ind_file) - Max_y
-                Table(2, ind_file) = Table(2, ind_file) - Max_z
+                Table(0, ind_file) = Table(0, ind_file) - media_x
+                Table(1, ind_file) = Table(1, ind_file) - media_y
+                Table(2, ind_file) = Table(2, ind_file) - media_z
             Next
 
             ' A running sum per axis with no division by Fs. Table_int(·,k+1) holds the sum of

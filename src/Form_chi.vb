@@ -5,7 +5,7 @@ Public Class Form_chi
 
         ' Each box is indexed by its sector number, the same index used for chi and
         ' elimina_settore.
-        ReDim xxx(N_sub_pezzi)
+        ReDim CheckBox_settori(N_sub_pezzi)
 
         Chart_chi.Series(0).ChartType = DataVisualization.Charting.SeriesChartType.Column
         Chart_chi.ChartAreas(0).AxisX.Maximum = N_sub_pezzi
@@ -21,20 +21,20 @@ Public Class Form_chi
 
 
         For j = 0 To N_sub_pezzi - 1
-            xxx(j) = New CheckBox
-            Me.Controls.Add(xxx(j))
-            xxx(j).Size = New System.Drawing.Size(50, 20) 'dimensioni
-            xxx(j).Text = CStr(j)
-            xxx(j).Font = New Drawing.Font(app_path, 8) 'font
+            CheckBox_settori(j) = New CheckBox
+            Me.Controls.Add(CheckBox_settori(j))
+            CheckBox_settori(j).Size = New System.Drawing.Size(50, 20) 'dimensioni
+            CheckBox_settori(j).Text = CStr(j)
+            CheckBox_settori(j).Font = New Drawing.Font(app_path, 8) 'font
             ' Checkboxes fill three columns right of the chart, with rows 20 pixels apart: sectors
             ' 0-16, then 17-32, then 33 onward. For example, sector 20 sits in the second column,
             ' 60 pixels below the chart top.
             If (j > 32) Then
-                xxx(j).Location = New Drawing.Size(Chart_chi.Left + Chart_chi.Width + 2 * xxx(j).Width, Chart_chi.Top + 20 * (j - 33))
+                CheckBox_settori(j).Location = New Drawing.Size(Chart_chi.Left + Chart_chi.Width + 2 * CheckBox_settori(j).Width, Chart_chi.Top + 20 * (j - 33))
             ElseIf (j > 16) Then
-                xxx(j).Location = New Drawing.Size(Chart_chi.Left + Chart_chi.Width + xxx(j).Width, Chart_chi.Top + 20 * (j - 17))
+                CheckBox_settori(j).Location = New Drawing.Size(Chart_chi.Left + Chart_chi.Width + CheckBox_settori(j).Width, Chart_chi.Top + 20 * (j - 17))
             Else
-                xxx(j).Location = New Drawing.Size(Chart_chi.Left + Chart_chi.Width, Chart_chi.Top + 20 * (j))
+                CheckBox_settori(j).Location = New Drawing.Size(Chart_chi.Left + Chart_chi.Width, Chart_chi.Top + 20 * (j))
             End If
 
         Next
@@ -63,7 +63,7 @@ Public Class Form_chi
 
         ' Every flag is rewritten, so unticking a box brings the sector back on the next press.
         For j = 0 To N_sub_pezzi - 1
-            If (xxx(j).Checked = True) Then
+            If (CheckBox_settori(j).Checked = True) Then
                 elimina_settore(j) = True
             Else
                 elimina_settore(j) = False

@@ -145,7 +145,7 @@ Public Module Variables
     Public passaggio() As Single
     Public passaggio2() As Single
     Public chi() As Single
-    Public xxx() As CheckBox
+    Public CheckBox_settori() As CheckBox
     Public f0 As Single
     Public f1 As Single
     Public f2 As Single

@@ -46,7 +46,7 @@ Module Varie
     ''' </summary>
     Public Sub mostra_cond()
         Dim k, status As Integer
-        Dim uc, j, ub As Double
+        Dim j As Double
         ' ReDim discards any earlier record.
         ReDim Table(3, durata_running * buffer_ricezione_continua / 6)
         mediax = 0
@@ -64,12 +64,12 @@ Module Varie
             Else
                 Form_base.Label_msg.Visible = False
 
-                For uc = 0 To buffer_ricezione_continua / 6
-                    Table(0, uc + k * buffer_ricezione_continua / 6) = dati_x(uc)
+                For j = 0 To buffer_ricezione_continua / 6
+                    Table(0, j + k * buffer_ricezione_continua / 6) = dati_x(j)
                 Next
 
-                For ub = 0 To buffer_ricezione_continua / 6
-                    Table(1, ub + k * buffer_ricezione_continua / 6) = dati_y(ub)
+                For j = 0 To buffer_ricezione_continua / 6
+                    Table(1, j + k * buffer_ricezione_continua / 6) = dati_y(j)
                 Next
                 For j = 0 To buffer_ricezione_continua / 6
                     Table(2, j + k * buffer_ricezione_continua / 6) = dati_z(j)
@@ -318,7 +318,7 @@ ad: Fs = 500 : NO_DC = False
     ''' of the 64 bytes are sent.
     ''' </summary>
     Function power_detect(ByVal codice As Integer)
-        Dim ub As Single
+        Dim exp_time As Single
         Dim s(63) As Byte
         Dim k As Integer
         s(31) = 48
@@ -326,17 +326,17 @@ ad: Fs = 500 : NO_DC = False
         k = codice - s(0) * 256
         s(1) = k
         Form_base.SerialPort1.Write(s, 0, 32)
-        ub = 1000
+        exp_time = 1000
 
 
-        power_detect = Read_Nbytes(ub, 1)
+        power_detect = Read_Nbytes(exp_time, 1)
     End Function
     ''' <summary>
     ''' Same packet layout as power_detect, with another value in byte 31 and 2 passed to
     ''' Read_Nbytes.
     ''' </summary>
     Function Leggi_Vbatt(ByVal codice As Integer)
-        Dim ub As Single
+        Dim exp_time As Single
         Dim s(63) As Byte
         Dim k As Integer
         s(31) = 32
@@ -344,9 +344,9 @@ ad: Fs = 500 : NO_DC = False
         k = codice - s(0) * 256
         s(1) = k
         Form_base.SerialPort1.Write(s, 0, 32)
-        ub = 1000
+        exp_time = 1000
 
-        Leggi_Vbatt = Read_Nbytes(ub, 2)
+        Leggi_Vbatt = Read_Nbytes(exp_time, 2)
 
 
     End Function
@@ -357,35 +357,35 @@ ad: Fs = 500 : NO_DC = False
     ''' </summary>
     Sub calcola_spettro_old(ByVal traccia As Integer, ByVal N_camp As Integer)
 
-        Dim ua, ub As Integer
-        Dim uc, uieme, alfa As Single
+        Dim n, k As Integer
+        Dim somma, angolo, alfa As Single
         Dim HXdaSX(8192), HXdaDX(8192) As Single
 
         alfa = (2 * PI) / N_camp
 
-        For ub = 0 To (N_camp - 1) / 2 Step 1
-            uc = 0
+        For k = 0 To (N_camp - 1) / 2 Step 1
+            somma = 0
 
-            For ua = 0 To N_camp - 1 Step 1
-                uieme = alfa * ub * ua
-                uc = Table(traccia, ua) * Cos(uieme) + uc
+            For n = 0 To N_camp - 1 Step 1
+                angolo = alfa * k * n
+                somma = Table(traccia, n) * Cos(angolo) + somma
             Next
-            HXdaSX(ub) = uc ^ 2
+            HXdaSX(k) = somma ^ 2
 
         Next
-        For ub = 0 To (N_camp - 1) / 2 Step 1
-            uc = 0
+        For k = 0 To (N_camp - 1) / 2 Step 1
+            somma = 0
 
-            For ua = 0 To N_camp - 1 Step 1
-                uieme = alfa * ub * ua
-                uc = Table(traccia, ua) * Sin(uieme) + uc
+            For n = 0 To N_camp - 1 Step 1
+                angolo = alfa * k * n
+                somma = Table(traccia, n) * Sin(angolo) + somma
             Next
-            HXdaDX(ub) = uc ^ 2
+            HXdaDX(k) = somma ^ 2
 
         Next
 
-        For ub = 0 To (N_camp - 1) / 2 Step 1
-            X_s(ub) = Sqrt(HXdaSX(ub) + HXdaDX(ub))
+        For k = 0 To (N_camp - 1) / 2 Step 1
+            X_s(k) = Sqrt(HXdaSX(k) + HXdaDX(k))
 
         Next
 
@@ -403,7 +403,7 @@ ad: Fs = 500 : NO_DC = False
 
         Dim k As Long
         Dim NumberOfBits As Long
-        Dim i, j, ubi, K1, K2, l1 As Long
+        Dim i, j, i1, K1, K2, l1 As Long
         Dim X, Y As Single
         Dim tx, tz, u As Single
         Dim angle As Double
@@ -461,11 +461,11 @@ ad: Fs = 500 : NO_DC = False
             For j = 1 To K2
                 i = j
                 Do
-                    ubi = i + K2
-                    tx = Re(ubi) * u - im(ubi) * X
-                    tz = Re(ubi) * X + im(ubi) * u
-                    Re(ubi) = Re(i) - tx
-                    im(ubi) = im(i) - tz
+                    i1 = i + K2
+                    tx = Re(i1) * u - im(i1) * X
+                    tz = Re(i1) * X + im(i1) * u
+                    Re(i1) = Re(i) - tx
+                    im(i1) = im(i) - tz
                     Re(i) = Re(i) + tx
                     im(i) = im(i) + tz
 
@@ -523,14 +523,14 @@ ad: Fs = 500 : NO_DC = False
         End If
 
         dato4 = ((dato4) And &H7F) * 2
-        Dim ua As Double
-        ua = dato2
-        ua = ua / 256 : Dim ub As Double : ub = dato3 : ub = ub / 256 : ub = ub / 256
-        Dim uc As Double : uc = dato4 : uc = uc / 256 : uc = uc / 256 : uc = uc / 256
+        Dim frazione2 As Double
+        frazione2 = dato2
+        frazione2 = frazione2 / 256 : Dim frazione3 As Double : frazione3 = dato3 : frazione3 = frazione3 / 256 : frazione3 = frazione3 / 256
+        Dim frazione4 As Double : frazione4 = dato4 : frazione4 = frazione4 / 256 : frazione4 = frazione4 / 256 : frazione4 = frazione4 / 256
 
         ' Adds the implicit leading 1, so manr lies in [1, 2). Example: bytes &H3F, &H80, 0, 0
         ' give exponent 127 and manr 1, so the result is 1.0.
-        manr = ua + ub + uc + 1
+        manr = frazione2 + frazione3 + frazione4 + 1
 
         ' Bias 127: bytes &H40, &H40, 0, 0 give exponent 128 and manr 1.5, so the result is 3.0.
         Tofloat = (-1) ^ s * 2 ^ (esponente - 127) * manr
@@ -541,20 +541,20 @@ ad: Fs = 500 : NO_DC = False
     ''' same holds for the next two loaders.
     ''' </summary>
     Sub coeffF50Hz_500()
-        Dim ua As Integer
-        For ua = 0 To 7 Step 1
+        Dim k As Integer
+        For k = 0 To 7 Step 1
 
-            Acoeff(ua) = ACoeff_50_500(ua)
-            Bcoeff(ua) = BCoeff_50_500(ua)
+            Acoeff(k) = ACoeff_50_500(k)
+            Bcoeff(k) = BCoeff_50_500(k)
         Next
 
 
     End Sub
     Sub coeffF10Hz_500()
-        Dim ua As Integer
-        For ua = 0 To 7 Step 1
-            Acoeff(ua) = ACoeff_10_500(ua)
-            Bcoeff(ua) = BCoeff_10_500(ua)
+        Dim k As Integer
+        For k = 0 To 7 Step 1
+            Acoeff(k) = ACoeff_10_500(k)
+            Bcoeff(k) = BCoeff_10_500(k)
 
 
         Next
@@ -563,10 +563,10 @@ ad: Fs = 500 : NO_DC = False
 
 
     Sub coeff_H_1_500()
-        Dim ua As Integer
-        For ua = 0 To 7 Step 1
-            Acoeff(ua) = Acoeff_H_1_500(ua)
-            Bcoeff(ua) = Bcoeff_H_1_500(ua)
+        Dim k As Integer
+        For k = 0 To 7 Step 1
+            Acoeff(k) = Acoeff_H_1_500(k)
+            Bcoeff(k) = Bcoeff_H_1_500(k)
 
 
         Next
@@ -623,7 +623,7 @@ ad: Fs = 500 : NO_DC = False
         ' DateTimePicker1 only.
         Dim anno, mese, giorno, ore, minuti As Integer
         Dim nome_file As String
-        Dim ua As Long
+        Dim k As Long
         anno = Form_base.DateTimePicker1.Value.Year
         mese = Form_base.DateTimePicker1.Value.Month
         giorno = Form_base.DateTimePicker1.Value.Day
@@ -667,10 +667,10 @@ ad: Fs = 500 : NO_DC = False
             Print(1, "CH2_ID = E" & vbCrLf)
             Print(1, "####--------------------------------" & vbCrLf)
 
-            For ua = 0 To N_camp
+            For k = 0 To N_camp
                 ' Column order V, N, E follows CH0_ID to CH2_ID: Table rows 2, 1, 0, as Open reads
                 ' them. Int rounds toward negative infinity, so -2.5 becomes -3.
-                Print(1, Int(Table(2, ua)), Int(Table(1, ua)), Int(Table(0, ua)) & vbCrLf)
+                Print(1, Int(Table(2, k)), Int(Table(1, k)), Int(Table(0, k)) & vbCrLf)
             Next
 
             FileClose(1)
@@ -689,13 +689,13 @@ ad: Fs = 500 : NO_DC = False
         If N_camp > 524288 Then N_camp = 524288 : res = MsgBox("Signal too long, Spectrum reduced to first 524288 samples")
         ReDim Re(N_camp), Im(N_camp)
 
-        Dim ub As Long
+        Dim k As Long
 
-        For ub = 0 To N_camp - 1 : Re(ub) = xin(ub) : Im(ub) = 0 : Next
+        For k = 0 To N_camp - 1 : Re(k) = xin(k) : Im(k) = 0 : Next
         calcola_spettro(inverse_FFT, Re, Im, N_camp)
         ' The transform uses 1-based indices, so this moves the first N/2 results down one place,
         ' putting the first bin in Re(0) and Im(0).
-        For uc As Double = 0 To (N_camp / 2) - 1 : Re(uc) = Re(uc + 1) : Im(uc) = Im(uc + 1) : Next
+        For j As Double = 0 To (N_camp / 2) - 1 : Re(j) = Re(j + 1) : Im(j) = Im(j + 1) : Next
 
 
         Exit Sub
@@ -705,66 +705,64 @@ ad: Fs = 500 : NO_DC = False
 
         Dim y(3, N_samples) As Single
         Dim ia As Long
-        Dim ib As Long
         Dim t1, t2 As Double
 
-        ib = traccia
         y = x
-        y(ib, 0) = 0
+        y(traccia, 0) = 0
         If no_filter = 0 Then
 
             For ia = 1 To N_samples
                 Select Case ia - 1
 
                     Case 0
-                        t2 = Bcoeff(1) * y(ib, ia - 1)
-                        t1 = Acoeff(0) * x(ib, ia) + Acoeff(1) * x(ib, ia - 1)
-                        y(ib, ia) = -t2 + t1
+                        t2 = Bcoeff(1) * y(traccia, ia - 1)
+                        t1 = Acoeff(0) * x(traccia, ia) + Acoeff(1) * x(traccia, ia - 1)
+                        y(traccia, ia) = -t2 + t1
 
                     Case 1
-                        t2 = Bcoeff(1) * y(ib, ia - 1) + Bcoeff(2) * y(ib, ia - 2)
-                        t1 = Acoeff(0) * x(ib, ia) + Acoeff(1) * x(ib, ia - 1) + Acoeff(2) * x(ib, ia - 2)
-                        y(ib, ia) = -t2 + t1
+                        t2 = Bcoeff(1) * y(traccia, ia - 1) + Bcoeff(2) * y(traccia, ia - 2)
+                        t1 = Acoeff(0) * x(traccia, ia) + Acoeff(1) * x(traccia, ia - 1) + Acoeff(2) * x(traccia, ia - 2)
+                        y(traccia, ia) = -t2 + t1
 
                     Case 2
-                        t2 = Bcoeff(1) * y(ib, ia - 1) + Bcoeff(2) * y(ib, ia - 2) + Bcoeff(3) * y(ib, ia - 3)
-                        t1 = Acoeff(0) * x(ib, ia) + Acoeff(1) * x(ib, ia - 1) + Acoeff(2) * x(ib, ia - 2) + Acoeff(3) * x(ib, ia - 3)
-                        y(ib, ia) = -t2 + t1
+                        t2 = Bcoeff(1) * y(traccia, ia - 1) + Bcoeff(2) * y(traccia, ia - 2) + Bcoeff(3) * y(traccia, ia - 3)
+                        t1 = Acoeff(0) * x(traccia, ia) + Acoeff(1) * x(traccia, ia - 1) + Acoeff(2) * x(traccia, ia - 2) + Acoeff(3) * x(traccia, ia - 3)
+                        y(traccia, ia) = -t2 + t1
 
                     Case 3
-                        t2 = Bcoeff(1) * y(ib, ia - 1) + Bcoeff(2) * y(ib, ia - 2) + Bcoeff(3) * y(ib, ia - 3) + Bcoeff(4) * x_f(ia - 4)
-                        t1 = Acoeff(0) * x(ib, ia) + Acoeff(1) * x(ib, ia - 1) + Acoeff(2) * x(ib, ia - 2) + Acoeff(3) * x(ib, ia - 3) + Acoeff(4) * x(ib, ia - 4)
-                        y(ib, ia) = -t2 + t1
+                        t2 = Bcoeff(1) * y(traccia, ia - 1) + Bcoeff(2) * y(traccia, ia - 2) + Bcoeff(3) * y(traccia, ia - 3) + Bcoeff(4) * x_f(ia - 4)
+                        t1 = Acoeff(0) * x(traccia, ia) + Acoeff(1) * x(traccia, ia - 1) + Acoeff(2) * x(traccia, ia - 2) + Acoeff(3) * x(traccia, ia - 3) + Acoeff(4) * x(traccia, ia - 4)
+                        y(traccia, ia) = -t2 + t1
 
                     Case 4
-                        t2 = Bcoeff(1) * y(ib, ia - 1) + Bcoeff(2) * y(ib, ia - 2) + Bcoeff(3) * y(ib, ia - 3) + Bcoeff(4) * x_f(ia - 4) + Bcoeff(5) * x_f(ia - 5)
-                        t1 = Acoeff(0) * x(ib, ia) + Acoeff(1) * x(ib, ia - 1) + Acoeff(2) * x(ib, ia - 2) + Acoeff(3) * x(ib, ia - 3) + Acoeff(4) * x(ib, ia - 4) + Acoeff(5) * x(ib, ia - 5)
-                        y(ib, ia) = -t2 + t1
+                        t2 = Bcoeff(1) * y(traccia, ia - 1) + Bcoeff(2) * y(traccia, ia - 2) + Bcoeff(3) * y(traccia, ia - 3) + Bcoeff(4) * x_f(ia - 4) + Bcoeff(5) * x_f(ia - 5)
+                        t1 = Acoeff(0) * x(traccia, ia) + Acoeff(1) * x(traccia, ia - 1) + Acoeff(2) * x(traccia, ia - 2) + Acoeff(3) * x(traccia, ia - 3) + Acoeff(4) * x(traccia, ia - 4) + Acoeff(5) * x(traccia, ia - 5)
+                        y(traccia, ia) = -t2 + t1
 
                     Case 5
-                        t2 = Bcoeff(1) * y(ib, ia - 1) + Bcoeff(2) * y(ib, ia - 2) + Bcoeff(3) * y(ib, ia - 3) + Bcoeff(4) * y(ib, ia - 4) + Bcoeff(5) * y(ib, ia - 5) + Bcoeff(6) * y(ib, ia - 6)
-                        t1 = Acoeff(0) * x(ib, ia) + Acoeff(1) * x(ib, ia - 1) + Acoeff(2) * x(ib, ia - 2) + Acoeff(3) * x(ib, ia - 3) + Acoeff(4) * x(ib, ia - 4) + Acoeff(5) * x(ib, ia - 5) + Acoeff(6) * x(ib, ia - 6)
-                        y(ib, ia) = -t2 + t1
+                        t2 = Bcoeff(1) * y(traccia, ia - 1) + Bcoeff(2) * y(traccia, ia - 2) + Bcoeff(3) * y(traccia, ia - 3) + Bcoeff(4) * y(traccia, ia - 4) + Bcoeff(5) * y(traccia, ia - 5) + Bcoeff(6) * y(traccia, ia - 6)
+                        t1 = Acoeff(0) * x(traccia, ia) + Acoeff(1) * x(traccia, ia - 1) + Acoeff(2) * x(traccia, ia - 2) + Acoeff(3) * x(traccia, ia - 3) + Acoeff(4) * x(traccia, ia - 4) + Acoeff(5) * x(traccia, ia - 5) + Acoeff(6) * x(traccia, ia - 6)
+                        y(traccia, ia) = -t2 + t1
 
                     Case 6
-                        t2 = Bcoeff(1) * y(ib, ia - 1) + Bcoeff(2) * y(ib, ia - 2) + Bcoeff(3) * y(ib, ia - 3) + Bcoeff(4) * y(ib, ia - 4) + Bcoeff(5) * y(ib, ia - 5) + Bcoeff(6) * y(ib, ia - 6) + Bcoeff(7) * y(ib, ia - 7)
-                        t1 = Acoeff(0) * x(ib, ia) + Acoeff(1) * x(ib, ia - 1) + Acoeff(2) * x(ib, ia - 2) + Acoeff(3) * x(ib, ia - 3) + Acoeff(4) * x(ib, ia - 4) + Acoeff(5) * x(ib, ia - 5) + Acoeff(6) * x(ib, ia - 6) + Acoeff(7) * x(ib, ia - 7)
-                        y(ib, ia) = -t2 + t1
+                        t2 = Bcoeff(1) * y(traccia, ia - 1) + Bcoeff(2) * y(traccia, ia - 2) + Bcoeff(3) * y(traccia, ia - 3) + Bcoeff(4) * y(traccia, ia - 4) + Bcoeff(5) * y(traccia, ia - 5) + Bcoeff(6) * y(traccia, ia - 6) + Bcoeff(7) * y(traccia, ia - 7)
+                        t1 = Acoeff(0) * x(traccia, ia) + Acoeff(1) * x(traccia, ia - 1) + Acoeff(2) * x(traccia, ia - 2) + Acoeff(3) * x(traccia, ia - 3) + Acoeff(4) * x(traccia, ia - 4) + Acoeff(5) * x(traccia, ia - 5) + Acoeff(6) * x(traccia, ia - 6) + Acoeff(7) * x(traccia, ia - 7)
+                        y(traccia, ia) = -t2 + t1
 
                     Case 7
-                        t2 = Bcoeff(1) * y(ib, ia - 1) + Bcoeff(2) * y(ib, ia - 2) + Bcoeff(3) * y(ib, ia - 3) + Bcoeff(4) * y(ib, ia - 4) + Bcoeff(5) * y(ib, ia - 5) + Bcoeff(6) * y(ib, ia - 6) + Bcoeff(7) * y(ib, ia - 7) + Bcoeff(8) * y(ib, ia - 8)
-                        t1 = Acoeff(0) * x(ib, ia) + Acoeff(1) * x(ib, ia - 1) + Acoeff(2) * x(ib, ia - 2) + Acoeff(3) * x(ib, ia - 3) + Acoeff(4) * x(ib, ia - 4) + Acoeff(5) * x(ib, ia - 5) + Acoeff(6) * x(ib, ia - 6) + Acoeff(7) * x(ib, ia - 7) + Acoeff(8) * x(ib, ia - 8)
-                        y(ib, ia) = -t2 + t1
+                        t2 = Bcoeff(1) * y(traccia, ia - 1) + Bcoeff(2) * y(traccia, ia - 2) + Bcoeff(3) * y(traccia, ia - 3) + Bcoeff(4) * y(traccia, ia - 4) + Bcoeff(5) * y(traccia, ia - 5) + Bcoeff(6) * y(traccia, ia - 6) + Bcoeff(7) * y(traccia, ia - 7) + Bcoeff(8) * y(traccia, ia - 8)
+                        t1 = Acoeff(0) * x(traccia, ia) + Acoeff(1) * x(traccia, ia - 1) + Acoeff(2) * x(traccia, ia - 2) + Acoeff(3) * x(traccia, ia - 3) + Acoeff(4) * x(traccia, ia - 4) + Acoeff(5) * x(traccia, ia - 5) + Acoeff(6) * x(traccia, ia - 6) + Acoeff(7) * x(traccia, ia - 7) + Acoeff(8) * x(traccia, ia - 8)
+                        y(traccia, ia) = -t2 + t1
 
                     Case 8
-                        t2 = Bcoeff(1) * y(ib, ia - 1) + Bcoeff(2) * y(ib, ia - 2) + Bcoeff(3) * y(ib, ia - 3) + Bcoeff(4) * y(ib, ia - 4) + Bcoeff(5) * y(ib, ia - 5) + Bcoeff(6) * y(ib, ia - 6) + Bcoeff(7) * y(ib, ia - 7) + Bcoeff(8) * y(ib, ia - 8) + Bcoeff(9) * y(ib, ia - 9)
-                        t1 = Acoeff(0) * x(ib, ia) + Acoeff(1) * x(ib, ia - 1) + Acoeff(2) * x(ib, ia - 2) + Acoeff(3) * x(ib, ia - 3) + Acoeff(4) * x(ib, ia - 4) + Acoeff(5) * x(ib, ia - 5) + Acoeff(6) * x(ib, ia - 6) + Acoeff(7) * x(ib, ia - 7) + Acoeff(8) * x(ib, ia - 8) + Acoeff(9) * x(ib, ia - 9)
-                        y(ib, ia) = -t2 + t1
+                        t2 = Bcoeff(1) * y(traccia, ia - 1) + Bcoeff(2) * y(traccia, ia - 2) + Bcoeff(3) * y(traccia, ia - 3) + Bcoeff(4) * y(traccia, ia - 4) + Bcoeff(5) * y(traccia, ia - 5) + Bcoeff(6) * y(traccia, ia - 6) + Bcoeff(7) * y(traccia, ia - 7) + Bcoeff(8) * y(traccia, ia - 8) + Bcoeff(9) * y(traccia, ia - 9)
+                        t1 = Acoeff(0) * x(traccia, ia) + Acoeff(1) * x(traccia, ia - 1) + Acoeff(2) * x(traccia, ia - 2) + Acoeff(3) * x(traccia, ia - 3) + Acoeff(4) * x(traccia, ia - 4) + Acoeff(5) * x(traccia, ia - 5) + Acoeff(6) * x(traccia, ia - 6) + Acoeff(7) * x(traccia, ia - 7) + Acoeff(8) * x(traccia, ia - 8) + Acoeff(9) * x(traccia, ia - 9)
+                        y(traccia, ia) = -t2 + t1
 
                     Case Else
-                        t2 = Bcoeff(1) * y(ib, ia - 1) + Bcoeff(2) * y(ib, ia - 2) + Bcoeff(3) * y(ib, ia - 3) + Bcoeff(4) * y(ib, ia - 4) + Bcoeff(5) * y(ib, ia - 5) + Bcoeff(6) * y(ib, ia - 6) + Bcoeff(7) * y(ib, ia - 7) + Bcoeff(8) * y(ib, ia - 8) + Bcoeff(9) * y(ib, ia - 9) + Bcoeff(10) * y(ib, ia - 10)
-                        t1 = Acoeff(0) * x(ib, ia) + Acoeff(1) * x(ib, ia - 1) + Acoeff(2) * x(ib, ia - 2) + Acoeff(3) * x(ib, ia - 3) + Acoeff(4) * x(ib, ia - 4) + Acoeff(5) * x(ib, ia - 5) + Acoeff(6) * x(ib, ia - 6) + Acoeff(7) * x(ib, ia - 7) + Acoeff(8) * x(ib, ia - 8) + Acoeff(9) * x(ib, ia - 9) + Acoeff(10) * x(ib, ia - 10)
-                        y(ib, ia) = -t2 + t1
+                        t2 = Bcoeff(1) * y(traccia, ia - 1) + Bcoeff(2) * y(traccia, ia - 2) + Bcoeff(3) * y(traccia, ia - 3) + Bcoeff(4) * y(traccia, ia - 4) + Bcoeff(5) * y(traccia, ia - 5) + Bcoeff(6) * y(traccia, ia - 6) + Bcoeff(7) * y(traccia, ia - 7) + Bcoeff(8) * y(traccia, ia - 8) + Bcoeff(9) * y(traccia, ia - 9) + Bcoeff(10) * y(traccia, ia - 10)
+                        t1 = Acoeff(0) * x(traccia, ia) + Acoeff(1) * x(traccia, ia - 1) + Acoeff(2) * x(traccia, ia - 2) + Acoeff(3) * x(traccia, ia - 3) + Acoeff(4) * x(traccia, ia - 4) + Acoeff(5) * x(traccia, ia - 5) + Acoeff(6) * x(traccia, ia - 6) + Acoeff(7) * x(traccia, ia - 7) + Acoeff(8) * x(traccia, ia - 8) + Acoeff(9) * x(traccia, ia - 9) + Acoeff(10) * x(traccia, ia - 10)
+                        y(traccia, ia) = -t2 + t1
                 End Select
             Next ia
         Else
@@ -899,14 +897,12 @@ ad: Fs = 500 : NO_DC = False
         Dim ia As Integer
         Dim y(3, N_samples) As Single
 
-        Dim ib As Integer
         Dim MM As Integer = 100
 
-        ib = traccia
 
         For ia = 0 To MM - 1
             If i - ia < 0 Then Continue For
-            y(ib, i) = y(ib, i) + FIRCoef(ia) * x_in(ib, i - ia)
+            y(traccia, i) = y(traccia, i) + FIRCoef(ia) * x_in(traccia, i - ia)
         Next
 
         FIR = y
@@ -915,11 +911,10 @@ ad: Fs = 500 : NO_DC = False
 
     Function windowing(ByVal traccia As Integer, ByVal a(,) As Double) As Double(,)
         'n tiene conto di N-samples.
-        Dim n, traccia1 As Long
+        Dim n As Long
 
-        traccia1 = traccia
         For n = 1 To N_samples
-            a(traccia1, n) = 2 * a(traccia1, n)
+            a(traccia, n) = 2 * a(traccia, n)
         Next n
         windowing = a
 
@@ -1140,13 +1135,13 @@ ad: Fs = 500 : NO_DC = False
     ''' </summary>
     Sub setta_grafici_HVSR()
         Dim k As Integer
-        Dim ua As Long
+        Dim alfa As Long
 
 
         Form_Spettro.Chart_HVSR.Series.Clear()
 
         ' The alpha of the window curves: 0 to 255 for 0 to 100 %.
-        ua = opacita * 255 / 100
+        alfa = opacita * 255 / 100
 
 
         Try
@@ -1157,7 +1152,7 @@ ad: Fs = 500 : NO_DC = False
                 Form_Spettro.Chart_HVSR.Series.Add(New System.Windows.Forms.DataVisualization.Charting.Series(k))
                 Form_Spettro.Chart_HVSR.Series(k).ChartType = Windows.Forms.DataVisualization.Charting.SeriesChartType.FastLine
 
-                Form_Spettro.Chart_HVSR.Series(k).Color = Color.FromArgb(ua, Color.FromArgb(RGB(CInt(255 * Rnd()), CInt(255 * Rnd()), CInt(255 * Rnd()))))
+                Form_Spettro.Chart_HVSR.Series(k).Color = Color.FromArgb(alfa, Color.FromArgb(RGB(CInt(255 * Rnd()), CInt(255 * Rnd()), CInt(255 * Rnd()))))
 
                 Form_Spettro.Chart_HVSR.Series(k).BorderWidth = 1
 
@@ -1260,12 +1255,12 @@ ad: Fs = 500 : NO_DC = False
     ''' </summary>
     Sub evaluate_HVSR()
 
-        Dim ua As MsgBoxResult
+        Dim responso As MsgBoxResult
         Dim k, k1 As Long
 
         ' When N_samples is 0, jumps to the label that hides the progress controls and re-enables
         ' the buttons.
-        If N_samples = 0 Then ua = MsgBox("No File !") : GoTo fine
+        If N_samples = 0 Then responso = MsgBox("No File !") : GoTo fine
 
 
         If (sensor_type = "mems") Or (sensor_type = "accelerometer") Then Form_Spettro.Label_acc_vel.Visible = True Else Form_Spettro.Label_acc_vel.Visible = False
@@ -1458,7 +1453,7 @@ fine:
     ''' shares its elements, and it is added to, so it must be zero on entry.
     ''' </summary>
     Sub Grafico_HVSR(ByVal HVm() As Single, ByVal HV(,) As Single)
-        Dim k2, ub, k, k1 As Integer
+        Dim k2, N_bin, k, k1 As Integer
         Dim HVm_t As Single
 
 
@@ -1494,7 +1489,7 @@ fine:
 
         ' Number of bins up to max_freq_HVSR. Fs = 500, L = 4096 and 20 Hz give 163.84, stored as
         ' 164, so points are spaced about 0.122 Hz apart.
-        ub = larghezza_settori_spettro * max_freq_HVSR / Fs
+        N_bin = larghezza_settori_spettro * max_freq_HVSR / Fs
         HVm_t = 0
 
         For j As Double = 1 To (larghezza_settori_spettro / 4) Step 1
@@ -1507,15 +1502,15 @@ fine:
         Form_Spettro.Chart_HVSR.ChartAreas(0).AxisY.Maximum = Int(HVm_t) + 1
         For k1 = 1 To N_sub_pezzi Step 1
             ' Starting at bin 1 keeps X above 0, which a logarithmic axis cannot show.
-            For k = 1 To ub Step 1
+            For k = 1 To N_bin Step 1
 
-                Form_Spettro.Chart_HVSR.Series(k1).Points.AddXY((k * max_freq_HVSR) / ub, (graph_ampl * HV(k1 - 1, k)))
+                Form_Spettro.Chart_HVSR.Series(k1).Points.AddXY((k * max_freq_HVSR) / N_bin, (graph_ampl * HV(k1 - 1, k)))
             Next
 
         Next
-        For k = 1 To ub Step 1
+        For k = 1 To N_bin Step 1
 
-            Form_Spettro.Chart_HVSR.Series(0).Points.AddXY((k * max_freq_HVSR) / ub, (graph_ampl * HVm(k)))
+            Form_Spettro.Chart_HVSR.Series(0).Points.AddXY((k * max_freq_HVSR) / N_bin, (graph_ampl * HVm(k)))
         Next
 
     End Sub

@@ -114,7 +114,7 @@ Public Class Hvsr
                    Clicca(Forme.Form_Spettro.Button3)
                    Dim c = Forme.Form_chi
                    Assert.Equal(4, c.Chart_chi.Series(0).Points.Count)
-                   xxx(1).Checked = True
+                   CheckBox_settori(1).Checked = True
                    Clicca(c.Button1)
                    c.Close()
                    Assert.Equal(2, N_sub_pezzi_pulito)
