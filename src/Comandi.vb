@@ -122,7 +122,7 @@ Module Comandi
             byte3 = data_rx(i + 2)
             ' The first byte of each triple is the most significant. Values above 8388607 are
             ' two's-complement negatives: 8388608 gives -8388608, and 16777215 gives -1.
-            dati_x(CInt(i_loop)) = byte3 + (byte2 * 256) + (byte1 * 65536)
+            dati_x(i_loop) = byte3 + (byte2 * 256) + (byte1 * 65536)
             If dati_x(i_loop) > 8388607 Then
                 dati_x(i_loop) = -16777216 + dati_x(i_loop)
             End If

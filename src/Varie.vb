@@ -455,7 +455,7 @@ ad: Fs = 500 : NO_DC = False
             u = 1 : X = 0
             l1 = 2 ^ k
             K2 = l1 / 2
-            angle = 3.14159265358979 / K2
+            angle = PI / K2
             c1 = Cos(angle)
             c2 = -1 * DIR * Sin(angle)
             For j = 1 To K2
@@ -603,9 +603,9 @@ ad: Fs = 500 : NO_DC = False
         My.Computer.FileSystem.DeleteFile(path)
         ' Lines end with a bare CR. File.ReadAllLines in leggi_init also splits on a lone CR, so
         ' the four values read back as four lines.
-        My.Computer.FileSystem.WriteAllText(path, ore & Chr(13), True)
-        My.Computer.FileSystem.WriteAllText(path, minuti & Chr(13), True)
-        My.Computer.FileSystem.WriteAllText(path, secondi & Chr(13), True)
+        My.Computer.FileSystem.WriteAllText(path, ore & vbCr, True)
+        My.Computer.FileSystem.WriteAllText(path, minuti & vbCr, True)
+        My.Computer.FileSystem.WriteAllText(path, secondi & vbCr, True)
         My.Computer.FileSystem.WriteAllText(path, Fs, True)
 
 
@@ -1773,11 +1773,11 @@ fine:
             file_num = 1
             FileOpen(file_num, nome_file, OpenMode.Output)
             For k = 0 To fine_header
-                Print(1, Linee_lette(k) & Chr(13) & Chr(10))
+                Print(1, Linee_lette(k) & vbCrLf)
             Next
 
             For k = 0 To N_samples
-                Print(1, Int(Table(0, k)), Int(Table(1, k)), Int(Table(2, k)) & Chr(13) & Chr(10))
+                Print(1, Int(Table(0, k)), Int(Table(1, k)), Int(Table(2, k)) & vbCrLf)
             Next
 
             FileClose(1)
