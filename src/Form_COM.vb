@@ -1,6 +1,6 @@
 Public Class Form_COM
 
-    Private Sub Form2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub Form_COM_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         For Each sp As String In My.Computer.Ports.SerialPortNames
             Me.ListBox1.Items.Add(sp)
         Next

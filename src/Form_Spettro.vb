@@ -104,7 +104,7 @@ Public Class Form_Spettro
     ''' Adds the amplitude spectrum of the selected axis as one more series on Chart_centrale. CLEAN
     ''' builds Series 0..32, so at most 32 spectra fit.
     ''' </summary>
-    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button_evaluate.Click
+    Private Sub Button_evaluate_Click(sender As Object, e As EventArgs) Handles Button_evaluate.Click
         Dim potenza As Long
         Dim responso As MsgBoxResult
 
@@ -238,7 +238,7 @@ Public Class Form_Spettro
     ''' <summary>
     ''' Rebuilds Series 0..32 so that Series(N_spettro) exists for every N_spettro from 1 to 32.
     ''' </summary>
-    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button_clean.Click
+    Private Sub Button_clean_Click(sender As Object, e As EventArgs) Handles Button_clean.Click
         Dim cont As Integer
 
         Chart_centrale.Series.Clear()
@@ -295,7 +295,7 @@ Public Class Form_Spettro
     ''' On a logarithmic axis the cursor position is the base-10 exponent, e.g. 1.3 gives about
     ''' 19.95 Hz. On a linear axis it is already in Hz.
     ''' </summary>
-    Private Sub Chart1_MouseDown(sender As Object, e As MouseEventArgs) Handles Chart_centrale.MouseDown
+    Private Sub Chart_centrale_MouseDown(sender As Object, e As MouseEventArgs) Handles Chart_centrale.MouseDown
 
         Dim f As Single
         f = Chart_centrale.ChartAreas(0).CursorX.Position
@@ -369,7 +369,7 @@ Public Class Form_Spettro
     ''' The button is hidden at design time. This path caps the shared N_samples at 16384 and plots
     ''' bins 1..N_samples/2 inclusive.
     ''' </summary>
-    Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button_old.Click
+    Private Sub Button_old_Click(sender As Object, e As EventArgs) Handles Button_old.Click
         Dim responso As MsgBoxResult
         Dim potenza As Integer
 
@@ -455,7 +455,7 @@ Public Class Form_Spettro
     ''' The button is hidden at design time. X_s is not resized here, so it must already hold at
     ''' least N_samples/2 + 1 elements from an earlier Evaluate Spectrum.
     ''' </summary>
-    Private Sub Button2_Click_1(sender As Object, e As EventArgs) Handles Button_3D.Click
+    Private Sub Button_3D_Click(sender As Object, e As EventArgs) Handles Button_3D.Click
         Dim cont, potenza As Integer
         Dim max, min As Single
 
@@ -662,7 +662,7 @@ Public Class Form_Spettro
     ''' Closes the SESAME and report forms because their contents come from the curves that are
     ''' about to be redrawn.
     ''' </summary>
-    Private Sub Button2_Click_3(sender As Object, e As EventArgs) Handles Button2.Click
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Form_SESAME_Cond.Close()
         Form_HVSR_resoconto.Close()
         setta_grafici_HVSR()
@@ -689,7 +689,7 @@ Public Class Form_Spettro
 
     End Sub
 
-    Private Sub Button3_Click_1(sender As Object, e As EventArgs) Handles Button3.Click
+    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         chi_quadro(HV, HVm)
         Form_chi.Show()
     End Sub
@@ -761,7 +761,7 @@ Public Class Form_Spettro
     ''' The SESAME form is closed and shown again, so its default instance is recreated with the new
     ''' verdict. All three verdetto entries must be true for "Satisfied".
     ''' </summary>
-    Private Sub Button4_Click_1(sender As Object, e As EventArgs) Handles Button_SESAME_verify.Click
+    Private Sub Button_SESAME_verify_Click(sender As Object, e As EventArgs) Handles Button_SESAME_verify.Click
         Form_SESAME_Cond.Close()
         verdetto = SESAME_Criteria()
         If verdetto(0) And verdetto(1) And verdetto(2) Then

@@ -14,7 +14,7 @@ Public Class Form_base
         Time_expired = True
     End Sub
 
-    Public Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Public Sub Form_base_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Dim i As Integer
         Dim traccia_percorso As String
@@ -210,14 +210,14 @@ Public Class Form_base
         Chart_time_z.SaveImage(nome_file, DataVisualization.Charting.ChartImageFormat.Jpeg)
     End Sub
 
-    Private Sub ToolStripButton2_Click_2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RS485_ToolStrip.Click
+    Private Sub RS485_ToolStrip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RS485_ToolStrip.Click
 
         Form_COM.ShowDialog()
 
     End Sub
 
 
-    Private Sub PictureBox7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RUN.Click
+    Private Sub RUN_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RUN.Click
 
         RUN.BorderStyle = BorderStyle.Fixed3D
         Label_dati_file.Visible = False
@@ -251,47 +251,47 @@ Public Class Form_base
     End Sub
 
 
-    Private Sub PictureBox8_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ALT.MouseHover
+    Private Sub ALT_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ALT.MouseHover
         ToolTip1.SetToolTip(Me.ALT, "STOP")
         Me.Cursor = Cursors.Hand
 
     End Sub
 
-    Private Sub PictureBox8_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ALT.MouseLeave
+    Private Sub ALT_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ALT.MouseLeave
         Me.Cursor = Cursors.Arrow
         ALT.BorderStyle = BorderStyle.FixedSingle
     End Sub
 
 
-    Private Sub PictureBox9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RESET.Click
+    Private Sub RESET_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RESET.Click
         RESET.BorderStyle = BorderStyle.FixedSingle
         Reset_micro()
         GroupBox_ACQ.Enabled = True
     End Sub
 
-    Private Sub PictureBox9_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RESET.MouseHover
+    Private Sub RESET_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RESET.MouseHover
         Me.Cursor = Cursors.Hand
 
     End Sub
 
-    Private Sub PictureBox9_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RESET.MouseLeave
+    Private Sub RESET_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RESET.MouseLeave
         Me.Cursor = Cursors.Arrow
 
         RESET.BorderStyle = BorderStyle.FixedSingle
     End Sub
 
-    Private Sub PictureBox10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox_exit.Click
+    Private Sub PictureBox_exit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox_exit.Click
         ' End stops the program without the usual form closing, so settings are saved first.
         Call save_init()
         End
     End Sub
 
-    Private Sub PictureBox10_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox_exit.MouseHover
+    Private Sub PictureBox_exit_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox_exit.MouseHover
         ToolTip1.SetToolTip(Me.PictureBox_exit, "EXIT")
         Me.Cursor = Cursors.Hand
     End Sub
 
-    Private Sub PictureBox10_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox_exit.MouseLeave
+    Private Sub PictureBox_exit_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox_exit.MouseLeave
         Me.Cursor = Cursors.Arrow
         PictureBox_exit.BorderStyle = BorderStyle.FixedSingle
     End Sub
@@ -431,7 +431,7 @@ salta:
     ''' Records a timed acquisition in blocks of 40 samples, fills Table and a scrolling 400-sample
     ''' preview, then offers to save. It runs until all blocks are read or ALT is set.
     ''' </summary>
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Start_ACQ.Click
+    Private Sub Button_Start_ACQ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Start_ACQ.Click
         Dim ind_camp, i As Integer
         Dim N_buffer As Integer
         Dim N_camp_all As Integer
@@ -618,12 +618,12 @@ dopo_chiusura:
 
     End Sub
 
-    Private Sub Button1_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Start_ACQ.MouseHover
+    Private Sub Button_Start_ACQ_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Start_ACQ.MouseHover
         Me.Cursor = Cursors.Hand
 
     End Sub
 
-    Private Sub Button1_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Start_ACQ.MouseLeave
+    Private Sub Button_Start_ACQ_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Start_ACQ.MouseLeave
         Me.Cursor = Cursors.Default
 
     End Sub
@@ -993,7 +993,7 @@ dopo_chiusura:
         End If
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_ok_sel_settore.Click
+    Private Sub Button_ok_sel_settore_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_ok_sel_settore.Click
         Dim s As MsgBoxResult
         s = MsgBox("Click OK to select this part", MsgBoxStyle.OkCancel)
         If s = MsgBoxResult.Ok Then
@@ -1019,7 +1019,7 @@ dopo_chiusura:
 
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_RS_settori.Click
+    Private Sub Button_RS_settori_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_RS_settori.Click
         Dim i As Integer
         ' Clears the marked windows, Series(1) to Series(N_settore); the trace in Series(0) stays.
         For i = 1 To N_settore
@@ -1031,7 +1031,7 @@ dopo_chiusura:
 
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Fine_sel_settori.Click
+    Private Sub Button_Fine_sel_settori_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Fine_sel_settori.Click
         Dim indice_pezzo As Integer
         Dim j As Long
         Dim n_subarr_per_settore, lung_pezzo As Integer
@@ -1194,7 +1194,7 @@ dopo_chiusura:
     Private Sub ALT_MouseCaptureChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ALT.MouseCaptureChanged
     End Sub
 
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Form_SAF_conv.Show()
 
     End Sub
@@ -1202,7 +1202,7 @@ dopo_chiusura:
     Private Sub ToolStrip1_ItemClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles ToolStrip1.ItemClicked
     End Sub
 
-    Private Sub NumericUpDown1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown_Z_zoom.ValueChanged
+    Private Sub NumericUpDown_Z_zoom_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown_Z_zoom.ValueChanged
         Dim i As Long
         Dim ampl As Single
 
